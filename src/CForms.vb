@@ -31,6 +31,7 @@ Public Class CForms
                             ' This tag can have no close tag, eg <SELECT /> 
                             If Not strTag.EndsWith("/>") Then
                                 ' So far we've only got the opening select tag. Look for options or form end
+                                nSavePosition = oParseHTML.Position
                                 strTag = oParseHTML.GetNextData
                                 nTagID = oParseHTML.TagID(strTag)
                                 ' Options are gathered until the select closes, another field or
@@ -42,7 +43,7 @@ Public Class CForms
                                     nTagID = oParseHTML.TagID(strTag)
                                 Loop
                                 ' Can break on one which requires a re-evaluate
-                                If (nTagID = CParseHTML.ETag.tagInput) Or (nTagID = CParseHTML.ETag.tagSelect) Or ((nTagID = CParseHTML.ETag.tagForm) And (nTagID <> CParseHTML.ETag.tagFormEnd)) Then
+                                If (nTagID = CParseHTML.ETag.tagInput) Or (nTagID = CParseHTML.ETag.tagSelect) Or (nTagID = CParseHTML.ETag.tagForm) Or (nTagID = CParseHTML.ETag.tagFormEnd) Then
                                     oParseHTML.Position = nSavePosition
                                 End If
                             End If

@@ -49,7 +49,7 @@ Public Class CMenu
         Dim oNode As CXMLNode
 
         ' Load from XML
-        Name = oXMLNode.StringValue(Key_Action_Name, "")
+        Name = oXMLNode(Key_Action_Name, "")
         For Each oNode In oXMLNode.ChildNodes
             oCommand = New CCommand(oNode)
             Commands.Add(oCommand)

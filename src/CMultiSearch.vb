@@ -91,7 +91,7 @@ Public Class CMultiSearch
     Private Sub Engine_FileStatusChanged(ByVal oFile As CFile)
         ' Files with an empty Title are not passed on. Invoke blocks the worker until the form has
         ' handled the event.
-        If oFile.Item("Title") <> "" Then _SynchronisingObject.Invoke(New FileStatusChangedDelegate(AddressOf FileStatusChangedSub), New Object() {oFile})
+        If oFile("Title") <> "" Then _SynchronisingObject.Invoke(New FileStatusChangedDelegate(AddressOf FileStatusChangedSub), New Object() {oFile})
     End Sub
     Private Sub CreateFileStatusChangedEventHandler(ByVal oEngine As CEngine)
         AddHandler oEngine.FileStatusChanged, AddressOf Me.Engine_FileStatusChanged

@@ -493,7 +493,7 @@ Public Class CParseHTML
         Loop
 
         'finish off the string
-        If strTerm <> "" Then
+        If strTerm <> "" Or intColumnNum <> intStartColumnNum Then
             If intColumnNum = intStartColumnNum Then
                 oNewRow = CreateTable.NewRow
             End If
@@ -559,12 +559,10 @@ Public Class CParseHTML
                     bBusyWithRowData = True
 
                     If bIncludeRowTag = True Then
-                        ' With bIncludeRowTag, the attributes of the <tr> become the first cell. A
-                        ' length of 4 means a bare "<tr>". Example: "<tr class=a>" stores
-                        ' "class=a".
-                        If Len(strText) <> 4 Then
+                        ' With bIncludeRowTag, the attributes of the <tr> become the first cell,
+                        ' empty for a bare "<tr>". Example: "<tr class=a>" stores "class=a".
                             intColumnNum += 1
-                            Dim strValue As String = strText.Substring(4, strText.Length - 5).Trim
+                            Dim strValue As String = strText.Substring(3, strText.Length - 4).Trim
                             If intColumnNum > GetNextTable.Columns.Count Then
                                 oNewColumn = New DataColumn
                                 oNewColumn.DataType = System.Type.GetType("System.String")
@@ -573,7 +571,6 @@ Public Class CParseHTML
                                 GetNextTable.Columns.Add(oNewColumn)
                             End If
                             oNewRow(intColumnNum - 1) = g_oStrings.CRLFTrim(strValue)
-                        End If
                     End If
 
                     eTagID = ETag.tagUnknown

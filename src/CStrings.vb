@@ -90,7 +90,7 @@ Public Class CStrings
 
     Public Function ConvertCRLF(ByVal strText As String) As String
         If strText = "" Then Return strText
-        Dim iX As Integer = strText.IndexOf(Chr(10), Math.Min(2, strText.Length))
+        Dim iX As Integer = strText.IndexOf(Chr(10), Math.Min(1, strText.Length))
         If iX <> -1 Then
             'we have a one byte char in the file
             If strText(iX - 1) <> Chr(13) Then

@@ -854,9 +854,9 @@ Public Class CTextTransform
         Dim strText As String
 
         strText = Me("text")
-        ' IndexOf with an empty string returns the start index, so an empty text yields an empty
-        ' result.
+        ' An empty text runs to the end, as in CopyTo, CutTo and TextBetween.
         intPos2 = strSource.IndexOf(strText, intPos)
+        If strText = "" Then intPos2 = strSource.Length
         If intPos2 = -1 Then
             Perform_TextTo = False
         Else
@@ -884,15 +884,14 @@ Public Class CTextTransform
         Dim strText As String
 
         strText = Me("text")
-        ' The kept span starts one character after the match start and ends just before the
-        ' cursor. For "a|bc" with the cursor at 4 and text "|", the result is "bc". A delimiter
-        ' longer than one character therefore leaves all but its first character in the result.
+        ' The kept span starts just after the match and ends just before the cursor. For "a|bc"
+        ' with the cursor at 4 and text "|", the result is "bc". An empty text keeps from the start.
         intPos2 = strSource.LastIndexOf(strText, intPos - 1)
         If strText = "" Then intPos2 = 0
         If intPos2 = -1 Then
             Perform_TextToReverse = False
         Else
-            strSource = strSource.Substring(intPos2 + 1, intPos - intPos2 - 1)
+            strSource = strSource.Substring(intPos2 + strText.Length, intPos - intPos2 - strText.Length)
             intPos = 0
             Perform_TextToReverse = True
         End If
@@ -983,10 +982,10 @@ Public Class CTextTransform
 
     Private Function Perform_RemoveBoundingQuotes(ByRef strSource As String, ByRef intPos As Integer, ByRef strClipboard As String) As Boolean
         ' The quotes are removed only when both ends carry one. The cursor moves back one to
-        ' follow the removed leading quote.
+        ' follow the removed leading quote, staying within the shortened text.
         If strSource.StartsWith("""") And strSource.EndsWith("""") Then
             strSource = strSource.Substring(1, strSource.Length - 2)
-            intPos -= 1
+            intPos = Math.Max(0, Math.Min(intPos - 1, strSource.Length))
         End If
         Perform_RemoveBoundingQuotes = True
     End Function
@@ -1231,7 +1230,6 @@ Public Class CTextTransform
                 intPos2 = intPosW + 1
                 bDoneHour = True
             Else
-                dDate = dDate.AddMinutes(-dDate.Minute)
                 bDoneHour = False
             End If
             intPosW = strSource.IndexOf("m", intPos2)
@@ -1239,9 +1237,9 @@ Public Class CTextTransform
                 dDate = dDate.AddMinutes(-strSource.Substring(intPos2, intPosW - intPos2))
                 intPos2 = intPosW + 1
             Else
-                ' With neither hours nor minutes given, the hour is zeroed too, so "3d" at
+                ' With neither hours nor minutes given, the hour and minutes are zeroed, so "3d" at
                 ' 14:37:12 gives midnight three days back. "1h30m" at 14:37:12 gives 13:07:00.
-                If Not bDoneHour Then dDate = dDate.AddHours(-dDate.Hour)
+                If Not bDoneHour Then dDate = dDate.AddHours(-dDate.Hour).AddMinutes(-dDate.Minute)
             End If
 
             strSource = dDate.ToString
@@ -1306,8 +1304,9 @@ Public Class CTextTransform
             Else
                 dSize = CDbl(strSource)
             End If
-            ' The cursor is left where it was, even though the text has been replaced.
+            ' The whole text is replaced, so the cursor goes back to 0.
             strSource = dSize.ToString
+            intPos = 0
             Perform_ConvertFilesizeToMB = True
         Catch
             Perform_ConvertFilesizeToMB = False
@@ -1338,6 +1337,7 @@ Public Class CTextTransform
             ' Non-numeric text, or a sum outside the Integer range, clears the source.
             strSource = (CInt(strSource) + CInt(strValue)).ToString()
             intPos = 0
+            Perform_AddValue = True
         Catch
             strSource = ""
         End Try

@@ -86,8 +86,8 @@ Public Class CXMLNode
 
     Public ReadOnly Property TextValue() As String
         Get
-            ' Only the first child's value is read.
-            Return _xmlNode.ChildNodes(0).Value
+            ' Only the first child's value is read. An empty element has none and gives "".
+            Return If(_xmlNode.HasChildNodes, _xmlNode.ChildNodes(0).Value, "")
         End Get
     End Property
 

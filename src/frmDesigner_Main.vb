@@ -274,11 +274,11 @@ Public Class frmDesigner_Main
       oMenuItem = sender
       intIndex = txtFileDescription.SelectionStart
 
-      ' The ~~Name~~ token goes in at the caret, and the caret is left at the start of the token.
+      ' The ~~Name~~ token goes in at the caret, and the caret is left after the token.
       ' With "Size " and the caret at 5, choosing Seeds gives "Size ~~Seeds~~". Any error is
       ' ignored.
       txtFileDescription.Text = txtFileDescription.Text.Insert(intIndex, "~~" & oMenuItem.Text & "~~")
-      txtFileDescription.SelectionStart = intIndex
+      txtFileDescription.SelectionStart = intIndex + oMenuItem.Text.Length + 4
     Catch
 
     End Try

@@ -341,6 +341,32 @@ Public Class frmDesigner_TableRows
         Call Me.DeleteRow()
     End Sub
 
+    Private Sub MoveRow(ByVal intStep As Integer)
+        Dim oRow As CRow = Form_Row
+        Dim intIndex As Integer
+
+        ' The DEFAULT row stays first, so it never moves and no row moves above it.
+        If oRow Is Nothing OrElse oRow.IsDefault Then Exit Sub
+        For intIndex = 1 To Page.Engine.Rows.Count
+            If Page.Engine.Rows(intIndex) Is oRow Then Exit For
+        Next
+        If intIndex + intStep < 2 Or intIndex + intStep > Page.Engine.Rows.Count Then Exit Sub
+        Page.Engine.Rows.Remove(intIndex)
+        Page.Engine.Rows.Add(oRow, oRow.Key, , intIndex + intStep - 1)
+        Call PopulateRows()
+
+        Form_Row = oRow
+        Call RefreshTable()
+    End Sub
+
+    Private Sub btnMoveRowUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveRowUp.Click
+        Call MoveRow(-1)
+    End Sub
+
+    Private Sub btnMoveRowDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveRowDown.Click
+        Call MoveRow(1)
+    End Sub
+
     Private Sub lvwRows_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwRows.SelectedIndexChanged
         If Me.bFireEvents Then Call Me.PopulateRow()
     End Sub

@@ -85,8 +85,8 @@ Public Class frmUpdate
         Dim oUEngine As CUpdateEngine
 
 
-        ' Engine rows are installed only when the manifest version is "0.7b".
-        If _oUpdate.Version <> "0.7b" Then
+        ' As in btnCheck_Click, an empty or "0.7b" program version installs the checked engine rows.
+        If _oUpdate.Version <> "" And _oUpdate.Version <> "0.7b" Then
             _oUpdate.Update()
         Else
             If lvwUpdate.CheckedItems.Count = 0 Then

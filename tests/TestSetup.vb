@@ -1,0 +1,20 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Shared set-up: the program's settings (in the test hive named by MONO_REGISTRY_PATH) and its folders under a temp folder.
+Public Module TestSetup
+
+    Public ReadOnly TestFolder As String = Path.Combine(Path.GetTempPath(), "th-tests-" & Process.GetCurrentProcess().Id) & "\"
+
+    Public Sub InitProgram()
+        If g_oSettings Is Nothing Then g_oSettings = New CSettings
+        EnginesFolder = TestFolder & "Engines\"
+        DesignerCacheFolder = TestFolder & "Designer Cache\"
+        TempFolder = TestFolder & "Temp\"
+        DownloadFolder = TestFolder & "Download\"
+        For Each strFolder As String In New String() {EnginesFolder, DesignerCacheFolder, TempFolder, DownloadFolder}
+            Directory.CreateDirectory(strFolder)
+        Next
+        If Engines Is Nothing Then Engines = New Collection
+    End Sub
+
+End Module
