@@ -90,7 +90,7 @@ Public Class CCommand
                     If g_oSettings.AskBeforeExecute Then
                         If MsgBox("Execute " & strFilename & "?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Execute") = MsgBoxResult.No Then Return False
                     End If
-                    Process.Start(DownloadFolder & strFilename)
+                    LaunchBrowser(IO.Path.GetFullPath(DownloadFolder & strFilename))
             End Select
             Return True
         Catch oException As Exception

@@ -309,7 +309,8 @@ Module modGlobal
         'Launches a web browser to view torrent (used when clicking torrent links in table)
         'The web browser launched depends on the users CHOOSEN DEFAULT browser
         If ONLINE Then
-            Process.Start(strURL)
+            ' Mono on Linux hands nothing to the desktop's opener by itself, so it is called by name.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & strURL & """") Else Process.Start(strURL)
         Else
             MsgBox(strURL, , "Launch Browser")
         End If

@@ -286,12 +286,15 @@ Public Class frmDesigner_Main
   End Sub
 
   Private Sub txtRegisterURL_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRegisterURL.Validating
+    ' Mono also validates the boxes of the disabled login panel when the form closes.
+    If Engine.Login Is Nothing Then Exit Sub
     ' The box is rewritten with the stored value, so it shows what RelativeURL produced.
     Engine.Login.RegisterURL = Engine.RelativeURL(txtRegisterURL.Text)
     txtRegisterURL.Text = Engine.Login.RegisterURL
   End Sub
 
   Private Sub txtLoginURL_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtLoginURL.Validating
+    If Engine.Login Is Nothing Then Exit Sub
     ' The box is rewritten with the stored value, so it shows what RelativeURL produced.
     Engine.Login.LoginURL = Engine.RelativeURL(txtLoginURL.Text)
     txtLoginURL.Text = Engine.Login.LoginURL
@@ -318,6 +321,7 @@ Public Class frmDesigner_Main
   End Sub
 
   Private Sub txtDomain_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDomain.Validating
+    If Engine.Login Is Nothing Then Exit Sub
     Engine.Login.Domain = txtDomain.Text
 
   End Sub

@@ -39,4 +39,21 @@ Public Class CommandTests
         Assert.False(File.Exists(DownloadFolder & "after.txt"))
     End Sub
 
+    <Fact>
+    Public Sub LaunchurlAndExecuteGoToTheOpener()
+        Dim oFile As CFile = ResultFile()
+        Dim strLog As String = Path.GetFullPath(TestFolder & "opened.log")
+        Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs")) & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("XDG_OPEN_LOG", strLog)
+        oFile.Page.Engine.HomePage = "http://site.example"
+        Menu("<action name=""Open""><launchurl url=""~~Link~~""/><execute filename=""~~Title~~.txt""/></action>").Perform(oFile)
+        Dim dtEnd As Date = Now.AddSeconds(10)
+        Do Until (File.Exists(strLog) AndAlso File.ReadAllLines(strLog).Length = 2) Or Now > dtEnd
+            Threading.Thread.Sleep(100)
+        Loop
+        Dim strOpened As String = File.ReadAllText(strLog)
+        Assert.Contains(" http://site.example/get.php?id=9" & vbLf, strOpened)
+        Assert.Contains(" " & Path.GetFullPath(DownloadFolder & "Film#Part 1.txt") & vbLf, strOpened)
+    End Sub
+
 End Class
