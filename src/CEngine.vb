@@ -489,7 +489,8 @@ Public Class CEngine
                 Next
             Loop
             Status = EEngineStatus.esOK
-        Catch ex As Threading.ThreadAbortException
+        Catch ex As Exception When TypeOf ex Is Threading.ThreadAbortException OrElse (Threading.Thread.CurrentThread.ThreadState And Threading.ThreadState.AbortRequested) <> 0
+            ' Under Mono an abort during a download comes wrapped in the request's own exception
             Status = EEngineStatus.esStopped
             If oPage IsNot Nothing AndAlso (oPage.Status = CPage.EPageStatus.psDownloading Or oPage.Status = CPage.EPageStatus.psExamining) Then
                 oPage.Status = CPage.EPageStatus.psStopped

@@ -550,10 +550,11 @@ Partial Public Class frmDesigner_Actions
             txtCommandVariable1.Validating
         Dim oCommand As CCommand
 
+        ' Mono also validates the boxes when the form closes, with no command or variable there.
+        If Not TypeOf lstMenu.SelectedItem Is CCommand OrElse CType(lstMenu.SelectedItem, CCommand).NumVariables < 1 Then Exit Sub
         Try
             oCommand = CType(lstMenu.Items.Item(lstMenu.SelectedIndex), CCommand)
-            ' This only succeeds when the selected row is a command. Otherwise the cast fails and
-            ' the exception is shown in a message box.
+            ' The selected row is a command; any other failure is shown in a message box.
             oCommand.Variable(0) = txtCommandVariable1.Text
         Catch oException As Exception
             MsgBox(oException.ToString)
@@ -569,6 +570,7 @@ Partial Public Class frmDesigner_Actions
             txtCommandVariable2.Validating
         Dim oCommand As CCommand
 
+        If Not TypeOf lstMenu.SelectedItem Is CCommand OrElse CType(lstMenu.SelectedItem, CCommand).NumVariables < 2 Then Exit Sub
         Try
             oCommand = CType(lstMenu.Items.Item(lstMenu.SelectedIndex), CCommand)
             oCommand.Variable(1) = txtCommandVariable2.Text

@@ -439,7 +439,7 @@ Public Class frmDesigner_Table
     Private Sub txtField_Column_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtField_Column.Validating
         ' Any failure, such as text that is not a whole number, cancels validation so focus stays
         ' in the box. The field keeps its old column.
-        If bFireEvents = True Then
+        If bFireEvents = True AndAlso Form_Field Is Nothing = False Then
             Try
                 Form_Field.Column = Form_FieldColumn
                 OutputTable = Nothing

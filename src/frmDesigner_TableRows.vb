@@ -753,8 +753,9 @@ Public Class frmDesigner_TableRows
     End Sub
 
     Private Sub txtRow_IDText_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRow_IDText.Validating
-        ' These boxes sit on pnlRow, which is disabled unless a row is selected, so
-        ' SelectedItems(0) is expected to exist.
+        ' These boxes sit on pnlRow, which is disabled unless a row is selected; Mono still
+        ' validates them when the form closes, with no row selected.
+        If Me.lvwRows.SelectedItems.Count = 0 Then Exit Sub
         Dim oLVI As ListViewItem = Me.lvwRows.SelectedItems(0)
         Me.Form_Row.Text = Me.Form_IDText
         oLVI.SubItems(2).Text = Me.Form_Row.Text
@@ -762,6 +763,7 @@ Public Class frmDesigner_TableRows
     End Sub
 
     Private Sub txtRow_IDColumn_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRow_IDColumn.Validating
+        If Me.lvwRows.SelectedItems.Count = 0 Then Exit Sub
         Dim oLVI As ListViewItem = Me.lvwRows.SelectedItems(0)
         Me.Form_Row.Column = Me.Form_IDColumn
         oLVI.SubItems(1).Text = Me.Form_Row.Column.ToString

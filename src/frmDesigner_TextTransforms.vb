@@ -147,7 +147,8 @@ Partial Public Class frmDesigner_TextTransforms
     Private Sub txtVariable1_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtVariable1.Validating
 
         ' This runs when focus leaves the box. It stores the value in the selected transform and
-        ' refreshes the preview.
+        ' refreshes the preview. Mono also validates it, hidden or not, when the form closes.
+        If _oCurrentTransform Is Nothing OrElse _oCurrentTransform.NumVariables < 1 Then Exit Sub
         _oCurrentTransform(0) = txtVariable1.Text
         Transform()
 
@@ -155,6 +156,7 @@ Partial Public Class frmDesigner_TextTransforms
 
     Private Sub txtVariable2_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtVariable2.Validating
 
+        If _oCurrentTransform Is Nothing OrElse _oCurrentTransform.NumVariables < 2 Then Exit Sub
         _oCurrentTransform(1) = txtVariable2.Text
         Transform()
 

@@ -45,4 +45,24 @@ Public Class ColumnTests
         Assert.True(CType(Activator.CreateInstance(tComparer, 1, False), IComparer).Compare(oBig, oSmall) < 0)
     End Sub
 
+    <Fact>
+    Public Sub FiltersDialogOkKeepsTheFiltersItShows()
+        UseTorrentEngines()
+        Filters = New Collection
+        Dim oForm As New frmFilters
+        Dim oTimer As New Windows.Forms.Timer
+        oTimer.Interval = 300
+        AddHandler oTimer.Tick, Sub()
+                                    oTimer.Stop()
+                                    Dim oControl As FilterControl = CType(oForm.Panel1.Controls("_Title0"), FilterControl)
+                                    oControl.ControlsVisible = True
+                                    oControl.txtTextValue.Text = "dvd"
+                                    oForm.btnOk.PerformClick()
+                                End Sub
+        oTimer.Start()
+        oForm.ShowDialog()
+        Assert.Equal(1, Filters.Count)
+        Assert.Equal("Title", CType(Filters(1), CFilter).FieldName)
+    End Sub
+
 End Class
