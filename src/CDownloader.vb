@@ -100,7 +100,7 @@ Public Class CDownloader
 
                 ' An equal pair closes the form, so it is sent only at the end, once the file is
                 ' closed. An empty file gets no status before that.
-                If oState.BytesRead <> oState.TotalBytes Then SendStatus(Percent(oState), oState.BytesRead, oState.TotalBytes)
+                If oState.BytesRead <> oState.TotalBytes Then SendStatus(oState.PercentComplete(), oState.BytesRead, oState.TotalBytes)
                 oState.Inputstream.BeginRead(oState.Data, 0, oState.BufferSize, AddressOf ReadCallback, oState)
             Else
                 ' Finished: the file is complete and closed before the final status
@@ -112,15 +112,6 @@ Public Class CDownloader
             Failed(oState, ex)
         End Try
     End Sub
-
-    ' HTTPDownloadState.PercentComplete overflows past about 21 MB, so this uses Long arithmetic
-    Private Function Percent(ByVal oState As HTTPDownloadState) As Integer
-        If oState.TotalBytes > 0 Then
-            Return CInt(Math.Min(100, CLng(oState.BytesRead) * 100 \ oState.TotalBytes))
-        Else
-            Return 0
-        End If
-    End Function
 
     Private Sub Failed(ByVal oState As HTTPDownloadState, ByVal ex As Exception)
         CloseStreams(oState)
