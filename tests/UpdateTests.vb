@@ -52,7 +52,7 @@ Public Class UpdateTests
 
     ' Runs one download with its events raised on a control's thread, as frmDownload does, and
     ' tells how it ended: "whole" when the file was complete and closed at the final status.
-    Private Function RunDownload(ByVal strFile As String, Optional ByVal bCancel As Boolean = False) As String
+    Private Function RunDownload(ByVal strFile As String, Optional ByVal strServer As String = Nothing, Optional ByVal bCancel As Boolean = False) As String
         Dim oControl As New Control
         Dim hWnd As IntPtr = oControl.Handle
         Dim oDownloader As New CDownloader(oControl)
@@ -68,7 +68,7 @@ Public Class UpdateTests
                                                 End Sub
         Dim oThread As Thread = Thread.CurrentThread
         AddHandler oDownloader.DownloadError, Sub(strMessage As String) strEnd = If(Thread.CurrentThread Is oThread, "error", "error off the control's thread")
-        oDownloader.Download(strBase & "/" & strFile, DownloadFolder, strFile, "", False, True)
+        oDownloader.Download(If(strServer, strBase) & "/" & strFile, DownloadFolder, strFile, "", False, True)
         If bCancel Then oDownloader.Cancel()
         Dim dteStop As Date = Now.AddSeconds(If(bCancel, 2, 20))
         Do While strEnd Is Nothing AndAlso Now < dteStop
@@ -90,9 +90,13 @@ Public Class UpdateTests
         Assert.Equal("error", RunDownload("missing.torrent"))
     End Sub
 
+    ' Cancelled before the server answers (it never does): the abort's error is not raised.
     <Fact>
     Public Sub CancelledDownloadRaisesNothing()
-        Assert.Null(RunDownload("missing.torrent", True))
+        Dim oSilent As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oSilent.Start()
+        Assert.Null(RunDownload("slow.torrent", "http://127.0.0.1:" & CType(oSilent.LocalEndpoint, IPEndPoint).Port, True))
+        oSilent.Stop()
     End Sub
 
     ' The stand-in's update area offers two engines, new here; one installed, the main window loads it.
