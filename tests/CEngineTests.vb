@@ -29,13 +29,6 @@ Public Class CEngineTests
         oSite = StandInSite.modSite.Start(intPort)
     End Sub
 
-    Private Function FreePort() As Integer
-        Dim oPort As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oPort.Start()
-        FreePort = CType(oPort.LocalEndpoint, IPEndPoint).Port
-        oPort.Stop()
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
         oSite.Close()
         g_oSettings.MaxPagesPerEngine = 0

@@ -17,4 +17,12 @@ Public Module TestSetup
         If Engines Is Nothing Then Engines = New Collection
     End Sub
 
+    ' A loopback port that nothing listens on, for a test's own server or a site that is down.
+    Public Function FreePort() As Integer
+        Dim oPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oPort.Start()
+        FreePort = CType(oPort.LocalEndpoint, Net.IPEndPoint).Port
+        oPort.Stop()
+    End Function
+
 End Module

@@ -21,13 +21,6 @@ Public Class UpdateTests
         oListener.BeginGetContext(AddressOf Serve, Nothing)
     End Sub
 
-    Private Shared Function FreePort() As Integer
-        Dim oPort As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oPort.Start()
-        FreePort = CType(oPort.LocalEndpoint, IPEndPoint).Port
-        oPort.Stop()
-    End Function
-
     Private Sub Serve(ByVal ar As IAsyncResult)
         Try
             Dim oContext As HttpListenerContext = oListener.EndGetContext(ar)
