@@ -68,7 +68,7 @@ Public Class frmDesigner_HTML
             Dim sw As New System.IO.StreamWriter(TempFolder & "temp.htm")
             sw.Write(txtHTML.Text)
             sw.Close()
-            Process.Start(TempFolder & "temp.htm")
+            LaunchBrowser(IO.Path.GetFullPath(TempFolder & "temp.htm"))
         Catch Excep As Exception
             MsgBox(Excep.ToString)
         End Try

@@ -78,7 +78,7 @@ Public Class frmSplash
     End Sub
 
     Private Sub lnkEmail_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEmail.LinkClicked
-        System.Diagnostics.Process.Start("mailto:author@mail.example")
+        LaunchBrowser("mailto:author@mail.example")
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked

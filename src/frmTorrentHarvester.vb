@@ -994,7 +994,7 @@ Public Class frmTorrentHarvester
         modGlobal.LaunchBrowser("http://app-website.example")
     End Sub
     Private Sub mnuMain_Help_Contact_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Contact.Click
-        System.Diagnostics.Process.Start("mailto:developer@mail.example")
+        modGlobal.LaunchBrowser("mailto:developer@mail.example")
     End Sub
 #End Region
 

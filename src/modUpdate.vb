@@ -98,7 +98,7 @@ Public Sub Update()
 If Not IsInsideFolder(TempFolder, Filename) Then Exit Sub
 If Download("Torrent Harvester Version " & Version, URL, Filename, TempFolder, "") Then
 If MsgBox("Torrent Harvester Version " & Version & " has been downloaded to " & TempFolder & ". Do you want to install this now?", MsgBoxStyle.YesNo, "Install Torrent Harvester") = MsgBoxResult.Yes Then
-	Process.Start(TempFolder & Filename)
+	LaunchBrowser(IO.Path.GetFullPath(TempFolder & Filename))
 	End
 End If
 End If

@@ -1,5 +1,6 @@
 ' Stand-in for the program's outside hosts: a torrent site (public search, members' area with a
-' login cookie, details pages, .torrent files) and the update site (/updates/), on 127.0.0.1 only.
+' login cookie, details pages, .torrent files) and the update site (/updates/, and /newer/ offering a newer
+' program with its installer), on 127.0.0.1 only.
 ' Run: mono StandInSite.exe PORT. Tests: StandInSite.modSite.Start(intPort), then .Close().
 Imports System.IO
 Imports System.Net
@@ -11,6 +12,8 @@ Public Module modSite
     Private Const CookieName As String = "member"
     ' The engines the update area offers are dated this day, later than the installed copies.
     Private Const UpdateDate As String = "20070115"
+    ' The program version that the second update area (/newer/) offers, newer than the one running.
+    Private Const NewerVersion As String = "0.8"
 
     Private _aoTorrents As CTorrent() = { _
         New CTorrent(1, "Software", "Ubuntu Linux 6.10 Desktop CD", 698.4, "2006-10-26", 412, 57), _
@@ -89,9 +92,13 @@ Public Module modSite
             ElseIf strPath.StartsWith("/members/torrents/") AndAlso strPath.EndsWith(".torrent") AndAlso Find(strPath.Substring(18, strPath.Length - 26), oTorrent) Then
                 SendTorrent(oRequest, oResponse, oTorrent)
             ElseIf strPath = "/updates/updates.txt" Then
-                Send(oResponse, "text/plain", Encoding.UTF8.GetBytes(UpdateFile()))
-            ElseIf strPath.StartsWith("/updates/Engine - ") AndAlso OfferedEngine(strPath.Substring(9)) <> "" Then
-                Send(oResponse, "text/xml", Encoding.UTF8.GetBytes(OfferedEngine(strPath.Substring(9))))
+                Send(oResponse, "text/plain", Encoding.UTF8.GetBytes(UpdateFile("0.7b", "Version 0.7b is the latest release.&#10;Engines for the stand-in site are listed below.")))
+            ElseIf strPath = "/newer/updates.txt" Then
+                Send(oResponse, "text/plain", Encoding.UTF8.GetBytes(UpdateFile(NewerVersion, "Version " & NewerVersion & " is out.&#10;- Faster searches&#10;- New engines")))
+            ElseIf strPath = "/newer/Torrent Harvester " & NewerVersion & ".upd" Then
+                Send(oResponse, "application/octet-stream", Encoding.UTF8.GetBytes("Stand-in installer of Torrent Harvester " & NewerVersion & vbLf))
+            ElseIf (strPath.StartsWith("/updates/Engine - ") OrElse strPath.StartsWith("/newer/Engine - ")) AndAlso OfferedEngine(strPath.Substring(strPath.IndexOf("/", 1) + 1)) <> "" Then
+                Send(oResponse, "text/xml", Encoding.UTF8.GetBytes(OfferedEngine(strPath.Substring(strPath.IndexOf("/", 1) + 1))))
             Else
                 oResponse.StatusCode = 404
                 SendHTML(oResponse, "Not Found", "<p>There is no page " & WebUtility.HtmlEncode(strPath) & " here.</p>")
@@ -211,10 +218,10 @@ Public Module modSite
         Return False
     End Function
 
-    ' The update file as CUpdate.Load reads it: a program element with release notes, then the engines offered.
-    Private Function UpdateFile() As String
+    ' The update file as CUpdate.Load reads it: a program element of this version with release notes, then the engines offered.
+    Private Function UpdateFile(ByVal strVersion As String, ByVal strNotes As String) As String
         Dim oBuilder As New StringBuilder("<updates>" & vbLf)
-        oBuilder.Append("<program version=""0.7b"" filename=""Torrent Harvester 0.7b.exe"" url=""Torrent Harvester 0.7b.upd"">Version 0.7b is the latest release.&#10;Engines for the stand-in site are listed below.</program>" & vbLf)
+        oBuilder.Append("<program version=""" & strVersion & """ filename=""Torrent Harvester " & strVersion & ".exe"" url=""Torrent Harvester " & strVersion & ".upd"">" & strNotes & "</program>" & vbLf)
         For Each strName As String In New String() {"Stand-in Public", "Stand-in Quick"}
             oBuilder.Append("<engine version=""0.7b"" name=""" & strName & """ date=""" & UpdateDate & """ filename=""Engine - " & strName & ".xml"" url=""Engine - " & strName & ".xml"" />" & vbLf)
         Next
