@@ -95,6 +95,7 @@ Public Class CFile
 			End If
 			For Each Filter As CFilter In Filters
 				Dim strText As String = Me.FieldText(Filter.FieldName)
+				If Filter.FieldName = "Engine" Then strText = Me.Page.Engine.Name
 				If Not Filter.Matches(strText) Then Return False
 			Next
 			Return True

@@ -297,32 +297,36 @@ Public Class CParseHTML
         ' PageLoadTimeout is in seconds and Timeout is in milliseconds. Example: 30 becomes 30000.
         oReq.Timeout = g_oSettings.PageLoadTimeout * 1000
         oReq.Method = strMethod
-        If strMethod = "POST" Then
-            oReq.ContentType = "application/x-www-form-urlencoded"
-            oOutStream = New StreamWriter(oReq.GetRequestStream)
-            oOutStream.Write(strPostData)
-            oOutStream.Close()
-        End If
+        Try
+            If strMethod = "POST" Then
+                oReq.ContentType = "application/x-www-form-urlencoded"
+                oOutStream = New StreamWriter(oReq.GetRequestStream)
+                oOutStream.Write(strPostData)
+                oOutStream.Close()
+            End If
 
-        'set user-agent to make us look like a normal browser
-        oReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; {E3B73135-9619-41CA-DBFD-F10504262CE5}; .NET CLR 1.1.4322; .NET CLR 2.0.50727)"
+            'set user-agent to make us look like a normal browser
+            oReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; {E3B73135-9619-41CA-DBFD-F10504262CE5}; .NET CLR 1.1.4322; .NET CLR 2.0.50727)"
 
-        'make request
-        oResp = DirectCast(oReq.GetResponse(), System.Net.HttpWebResponse)
-        oInStream = oResp.GetResponseStream
-        ' Encoding.Default is the system ANSI code page. The charset the response declares is not
-        ' used.
-        e = Encoding.Default
-        oSR = New StreamReader(oInStream, e)
+            'make request
+            oResp = DirectCast(oReq.GetResponse(), System.Net.HttpWebResponse)
+            oInStream = oResp.GetResponseStream
+            ' Encoding.Default is the system ANSI code page. The charset the response declares is not
+            ' used.
+            e = Encoding.Default
+            oSR = New StreamReader(oInStream, e)
 
-        'put response into my data
-        _strHTML = oSR.ReadToEnd
-        ' An empty body is treated as a failed load.
-        If _strHTML = "" Then Throw New Exception("No Data") 'and raise an error if appropriate
-        ' CompareMethod.Text makes the replacement case-insensitive, so "&NBSP;" also becomes a
-        ' space.
-        _strHTML = Replace(_strHTML, "&nbsp;", " ", 1, -1, CompareMethod.Text)
-        If Not oResp Is Nothing Then oResp.Close()
+            'put response into my data
+            _strHTML = oSR.ReadToEnd
+            ' An empty body is treated as a failed load.
+            If _strHTML = "" Then Throw New Exception("No Data") 'and raise an error if appropriate
+            ' CompareMethod.Text makes the replacement case-insensitive, so "&NBSP;" also becomes a
+            ' space.
+            _strHTML = Replace(_strHTML, "&nbsp;", " ", 1, -1, CompareMethod.Text)
+        Finally
+            ' However the fetch ends (an error, a Stop's Thread.Abort), its connection is let go.
+            If Not oResp Is Nothing Then oResp.Close() Else oReq.Abort()
+        End Try
 
         _intPos = 0
     End Sub

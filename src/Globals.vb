@@ -201,9 +201,6 @@ Module modGlobal
             Call g_oSettings.ReadCurrentEngines()
         End If
 
-        _frmTorrentHarvester.Size = New Size(g_oSettings.WindowWidth, g_oSettings.WindowHeight)
-        _frmTorrentHarvester.WindowState = g_oSettings.WindowState
-
         _frmTorrentHarvester.ShowDialog()
     End Sub
 
@@ -372,7 +369,7 @@ Public Class HTTPDownloadState
         'Calculates how much has been downloaded (in percentage of total bytes)
         If TotalBytes > 0 Then
             ' Integer division: 5,000 of 20,000 bytes gives 25. A zero or negative total gives 0.
-            Return (BytesRead * 100) \ TotalBytes
+            Return CInt((CLng(BytesRead) * 100) \ TotalBytes)
         Else
             Return 0
         End If

@@ -171,6 +171,7 @@ Public Class frmColumns
 
             g_oSettings.CurrentCategory = cboCategory_Columns.Text
             PopulateColumnLists()
+            Column_EnableButtons()
 
         End If
     End Sub

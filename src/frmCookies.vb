@@ -78,6 +78,7 @@ Public Class frmCookies
             g_oSettings.UserCookieFolder = FolderBrowserDialog1.SelectedPath
             g_oSettings.SelectedCookieFolder = FolderBrowserDialog1.SelectedPath
             Me.cboCookieFolder.Items(0) = g_oSettings.UserCookieFolder
+            cboCookieFolder_SelectedIndexChanged(sender, e)
         End If
 
     End Sub

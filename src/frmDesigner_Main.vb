@@ -67,9 +67,9 @@ Public Class frmDesigner_Main
         Engine.Pages = Nothing
       Case MsgBoxResult.No
         strCookie = ""
-        ' The session cookie is read before Load and put back after it, so discarding edits does
-        ' not also discard the login cookie already held for this engine.
-        If Engine.Login IsNot Nothing Then strCookie = Engine.Login.Cookie
+        ' The session cookie held when the form opened is put back after Load, so discarding edits
+        ' does not also discard the login cookie already held for this engine.
+        strCookie = _oPreviousLogin.Cookie
         Engine.Load()
         If Engine.Login IsNot Nothing Then Engine.Login.Cookie = strCookie
         Engine.Pages = Nothing

@@ -338,6 +338,9 @@ Public Class frmDesigner_TableRows
     End Sub
 
     Private Sub mnuDeleteRow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDeleteRow.Click
+        ' The rule of the right-clicked grid row, whose marker grdInputTable_MouseDown read.
+        Me.lvwRows.SelectedItems.Clear()
+        Me.Form_Row = CType(Me.Page.Engine.Rows(Me.InputTable.Rows(Me.grdInputTable.CurrentCell.RowNumber)(0).ToString), CRow)
         Call Me.DeleteRow()
     End Sub
 

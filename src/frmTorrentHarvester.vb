@@ -500,6 +500,9 @@ Public Class frmTorrentHarvester
     ''' </summary>
     Private Sub frmTorrentHarvester_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.sbrStatus.Panels(1).Text = "Version 0.7b (c) 2006 GarneZa"
+        ' Set here, after the form's autoscaling, so the window opens at the saved size.
+        Me.Size = New Size(g_oSettings.WindowWidth, g_oSettings.WindowHeight)
+        Me.WindowState = g_oSettings.WindowState
         Me.ListFont = g_oSettings.ListFont
         Me.PopulateCategories()
         Me.PopulateSearchColumns()
@@ -709,6 +712,13 @@ Public Class frmTorrentHarvester
         Else
             '-- Swallow the events fired by populating the list '
         End If
+    End Sub
+    ''' <summary>
+    ''' Mono applies the clicked state without the NewValue that ItemCheck set, so an engine whose
+    ''' check was refused is unticked here.
+    ''' </summary>
+    Private Sub lvwEngines_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvwEngines.ItemChecked
+        If Me.bFireEvents AndAlso TypeOf e.Item.Tag Is CEngine AndAlso e.Item.Checked AndAlso Not CType(e.Item.Tag, CEngine).IsCurrent Then e.Item.Checked = False
     End Sub
     Private Sub RecolourEngines()
         For Each itm As ListViewItem In Me.lvwEngines.Items
@@ -931,9 +941,10 @@ Public Class frmTorrentHarvester
     End Sub
     ''' <summary>
     ''' Expand is enabled only while the engine is collapsed, and a collapsed engine has no page
-    ''' rows, so the selected row here is always an engine row.
+    ''' rows, so a selected row here is always an engine row.
     ''' </summary>
     Private Sub mnuEngines_Expand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEngines_Expand.Click
+        If Me.lvwEngines.SelectedItems.Count = 0 Then Exit Sub
         SyncLock Me.lvwEngines
             Dim item As ListViewItem = Me.lvwEngines.SelectedItems(0)
             Dim oEngine As CEngine = CType(item.Tag, CEngine)
@@ -943,6 +954,7 @@ Public Class frmTorrentHarvester
         End SyncLock
     End Sub
     Private Sub mnuEngines_Collapse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEngines_Collapse.Click
+        If Me.lvwEngines.SelectedItems.Count = 0 Then Exit Sub
         SyncLock Me.lvwEngines
             Dim item As ListViewItem = Me.lvwEngines.SelectedItems(0)
             Dim oEngine As CEngine

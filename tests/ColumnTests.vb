@@ -45,6 +45,41 @@ Public Class ColumnTests
         Assert.True(CType(Activator.CreateInstance(tComparer, 1, False), IComparer).Compare(oBig, oSmall) < 0)
     End Sub
 
+    ' The Engine column shows the engine's name, which no result field holds; its filter tests that name.
+    <Fact>
+    Public Sub EngineFilterTestsTheEngineName()
+        InitProgram()
+        Dim oFile As New CFile
+        oFile.Page = New CPage
+        oFile.Page.Engine = New CEngine("Stand-in Public")
+        oFile("Title") = "Ubuntu Linux"
+        Dim oFilter As New CFilter
+        oFilter.FieldName = "Engine"
+        oFilter.FieldType = CField.EFieldType.ftText
+        oFilter.TextValue = "Stand-in public"
+        Filters = New Collection
+        Filters.Add(oFilter)
+        Assert.True(oFile.Matches())
+        oFilter.TextValue = "other"
+        oFilter.bAllowBlank = True
+        Assert.False(oFile.Matches())
+        Filters = New Collection
+    End Sub
+
+    ' Under Mono clearing a list raises no SelectedIndexChanged: after another category's columns
+    ' are listed, Move Down must not stay enabled for a selection that has gone.
+    <Fact>
+    Public Sub ColumnsDialogButtonsFollowTheSelectionAfterACategoryChange()
+        UseTorrentEngines()
+        Dim oForm As New frmColumns
+        oForm.Show()
+        oForm.lvwCategoryColumns.Items(0).Selected = True
+        Assert.True(oForm.btnColumnMoveDown.Enabled)
+        oForm.cboCategory_Columns.SelectedIndex = 0
+        Assert.False(oForm.btnColumnMoveDown.Enabled)
+        oForm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub FiltersDialogOkKeepsTheFiltersItShows()
         UseTorrentEngines()

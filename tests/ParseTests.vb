@@ -1,5 +1,49 @@
-' Result tables cut from a page as CEngine does, with its "--Row--" key column.
+Imports System.Net
+Imports System.Threading
+
+' Pages fetched, and result tables cut from a page as CEngine does, with its "--Row--" key column.
 Public Class ParseTests
+
+    ' A fetch stopped by Thread.Abort, as a search's Stop does, lets its connection go: after two
+    ' (all that a site gets at once under Mono), the same site still answers.
+    <Fact>
+    Public Sub StoppedFetchesLetTheirConnectionsGo()
+        InitProgram()
+        Dim strSite As String = "http://127.0.0.1:" & FreePort() & "/"
+        Dim oListener As New HttpListener
+        oListener.Prefixes.Add(strSite)
+        oListener.Start()
+        ' Answers every page but /hang, which it never answers.
+        Dim oServer As New Thread(Sub()
+                                      Try
+                                          Do
+                                              Dim oContext As HttpListenerContext = oListener.GetContext()
+                                              If oContext.Request.Url.AbsolutePath <> "/hang" Then
+                                                  Dim abytPage() As Byte = Text.Encoding.ASCII.GetBytes("<p>answered</p>")
+                                                  oContext.Response.OutputStream.Write(abytPage, 0, abytPage.Length)
+                                                  oContext.Response.Close()
+                                              End If
+                                          Loop
+                                      Catch
+                                      End Try
+                                  End Sub)
+        oServer.IsBackground = True
+        oServer.Start()
+        Dim oParseHTML As New CParseHTML
+        Try
+            For nStop As Integer = 1 To 2
+                Dim oFetch As New Thread(Sub() oParseHTML.GetPageHTML(strSite & "hang", ""))
+                oFetch.Start()
+                Thread.Sleep(500)
+                oFetch.Abort()
+                oFetch.Join()
+            Next
+            oParseHTML.GetPageHTML(strSite, "")
+        Finally
+            oListener.Close()
+        End Try
+        Assert.Equal("<p>answered</p>", oParseHTML.HTML)
+    End Sub
 
     <Fact>
     Public Sub CreateTableKeepsALastRowEndingOnADelimiter()

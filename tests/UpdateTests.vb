@@ -83,6 +83,15 @@ Public Class UpdateTests
         Assert.Equal("error", RunDownload("missing.torrent"))
     End Sub
 
+    ' Past 21 MB the byte count times 100 no longer fits in an Integer.
+    <Fact>
+    Public Sub PercentCompleteOfALargeDownload()
+        Dim oState As New HTTPDownloadState
+        oState.TotalBytes = 60000000
+        oState.BytesRead = 30000000
+        Assert.Equal(50, oState.PercentComplete())
+    End Sub
+
     ' Cancelled before the server answers (it never does): the abort's error is not raised.
     <Fact>
     Public Sub CancelledDownloadRaisesNothing()
