@@ -207,13 +207,16 @@ Public Class CParseHTML
         If _intPos + 4 < _strHTML.Length Then
             ' Several comments in a row are all skipped before the tag or text is read.
             Do
-                If _strHTML.Substring(_intPos, 4) = "<!--" Then
-                    _intPos = _strHTML.IndexOf("-->", _intPos) + 3
+                If _intPos + 4 <= _strHTML.Length AndAlso _strHTML.Substring(_intPos, 4) = "<!--" Then
+                    ' A comment with no end runs to the end of the page.
+                    _intPos = _strHTML.IndexOf("-->", _intPos)
+                    If _intPos = -1 Then _intPos = _strHTML.Length Else _intPos += 3
                 Else
                     Exit Do
                 End If
             Loop
         End If
+        If EOF Then Return strReturn
 
         bTag = (_strHTML(_intPos) = "<")
         Do
@@ -298,15 +301,15 @@ Public Class CParseHTML
         oReq.Timeout = g_oSettings.PageLoadTimeout * 1000
         oReq.Method = strMethod
         Try
+            'set user-agent to make us look like a normal browser
+            oReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; {E3B73135-9619-41CA-DBFD-F10504262CE5}; .NET CLR 1.1.4322; .NET CLR 2.0.50727)"
+
             If strMethod = "POST" Then
                 oReq.ContentType = "application/x-www-form-urlencoded"
                 oOutStream = New StreamWriter(oReq.GetRequestStream)
                 oOutStream.Write(strPostData)
                 oOutStream.Close()
             End If
-
-            'set user-agent to make us look like a normal browser
-            oReq.UserAgent = "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; {E3B73135-9619-41CA-DBFD-F10504262CE5}; .NET CLR 1.1.4322; .NET CLR 2.0.50727)"
 
             'make request
             oResp = DirectCast(oReq.GetResponse(), System.Net.HttpWebResponse)
@@ -316,8 +319,8 @@ Public Class CParseHTML
             e = Encoding.Default
             oSR = New StreamReader(oInStream, e)
 
-            'put response into my data
-            _strHTML = oSR.ReadToEnd
+            'put response into my data (through HTML, which clears the cached copies of the last page)
+            HTML = oSR.ReadToEnd
             ' An empty body is treated as a failed load.
             If _strHTML = "" Then Throw New Exception("No Data") 'and raise an error if appropriate
             ' CompareMethod.Text makes the replacement case-insensitive, so "&NBSP;" also becomes a
@@ -369,8 +372,8 @@ Public Class CParseHTML
         tagOptionEnd = 209
     End Enum
     ''' <summary>
-    ''' strText must not be empty. The tag name runs from after "&lt;" or "&lt;/" up to the first
-    ''' whitespace or "&gt;".
+    ''' An empty strText, as GetNextData gives at the end of the page, is text. The tag name runs
+    ''' from after "&lt;" or "&lt;/" up to the first whitespace or "&gt;".
     ''' </summary>
     Public Function TagID(ByVal strText As String) As ETag
         Dim bClosing As Boolean
@@ -379,7 +382,7 @@ Public Class CParseHTML
         Dim strTag As String
         Dim eResult As ETag
 
-        If strText(0) = "<" Then
+        If strText.StartsWith("<") Then
             bClosing = (strText(1) = "/")
             If bClosing = True Then
                 intStart = 2
@@ -542,8 +545,11 @@ Public Class CParseHTML
             Dim strText As String
             Dim eTagID As ETag
 
-            'find a table
-            PositionAtNext("<table", False)
+            'find a table (none left gives an empty table, with the position at the end)
+            If PositionAtNext("<table", False) = False Then
+                _intPos = HTML.Length
+                Exit Function
+            End If
             intTableDepth += 1
 
             'go to row

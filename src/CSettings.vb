@@ -388,7 +388,7 @@ Public Class CSettings
         'Read engine names from the registry
         Dim astrCurrentEngines() As String
         Dim oRegistryKey As RegistryKey = RegistryBase()
-        astrCurrentEngines = oRegistryKey.GetValue(Key_CurrentEngines)
+        astrCurrentEngines = oRegistryKey.GetValue(Key_CurrentEngines, Default_CurrentEngines)
         oRegistryKey.Close()
         oRegistryKey = Nothing
 
@@ -673,15 +673,15 @@ Public Class CSettings
     Public Property RegistryString(ByVal strKey As String) As String
         Get
             Dim strValue As String
+            Dim oRegistryKey As RegistryKey = RegistryBase()
             Try
-                Dim oRegistryKey As RegistryKey = RegistryBase()
                 ' A missing value makes ToString throw. The error is swallowed and Nothing is
                 ' returned.
                 strValue = oRegistryKey.GetValue(strKey).ToString
-                oRegistryKey.Close()
-                oRegistryKey = Nothing
             Catch
             End Try
+            oRegistryKey.Close()
+            oRegistryKey = Nothing
             RegistryString = strValue
         End Get
         Set(ByVal Value As String)

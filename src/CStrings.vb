@@ -79,12 +79,12 @@ Public Class CStrings
             iX += 1
         Loop
         If sReturn.IndexOf("&"c) = -1 Then Return sReturn
-        sReturn = Replace(sReturn, "&amp;", "&")
         sReturn = Replace(sReturn, "&quot;", """")
         sReturn = Replace(sReturn, "&lt;", "<")
         sReturn = Replace(sReturn, "&gt;", ">")
         sReturn = Replace(sReturn, "&#x200B;", "")
         sReturn = Replace(sReturn, "&#039;", "'")
+        sReturn = Replace(sReturn, "&amp;", "&")
         Return sReturn
     End Function
 

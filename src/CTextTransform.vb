@@ -886,7 +886,8 @@ Public Class CTextTransform
         strText = Me("text")
         ' The kept span starts just after the match and ends just before the cursor. For "a|bc"
         ' with the cursor at 4 and text "|", the result is "bc". An empty text keeps from the start.
-        intPos2 = strSource.LastIndexOf(strText, intPos - 1)
+        ' With the cursor at 0 there is nothing before it to find.
+        If intPos > 0 Then intPos2 = strSource.LastIndexOf(strText, intPos - 1) Else intPos2 = -1
         If strText = "" Then intPos2 = 0
         If intPos2 = -1 Then
             Perform_TextToReverse = False

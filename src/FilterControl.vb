@@ -112,7 +112,8 @@ Public Class FilterControl
             Return Val(Me.txtNumberValue.Text)
         End Get
         Set(ByVal value As Double)
-            Me.txtNumberValue.Text = value.ToString
+            ' Str writes the invariant form that Val reads back, whatever the culture.
+            Me.txtNumberValue.Text = Trim(Str(value))
         End Set
     End Property
 
@@ -185,13 +186,13 @@ Public Class FilterControl
             Select Case Me.DataType
                 Case CField.EFieldType.ftNumber
                     Try
-                        Dim num As Double = Val(Me.txtNumberValue.Text)
+                        Dim num As Double = CDbl(Me.txtNumberValue.Text)
                     Catch
                         Return "Invalid number for " & Me.ColumnName
                     End Try
                 Case CField.EFieldType.ftFilesize
                     Try
-                        Dim num As Double = Val(Me.txtFilesizeValue.Text)
+                        Dim num As Double = CDbl(Me.txtFilesizeValue.Text)
                     Catch
                         Return "Invalid filesize for " & Me.ColumnName
                     End Try

@@ -248,6 +248,7 @@ Module modGlobal
         Catch
             Return dteDefault
         End Try
+        Return dteDefault
     End Function
 
 #Region " Download Code "
@@ -269,6 +270,7 @@ Module modGlobal
             .URL = strURL
             .Cookie = strCookie
             .ShowDialog()
+            .Dispose()
         End With
         Return Not bDownloadFail
     End Function

@@ -298,11 +298,11 @@ Partial Public Class frmDesigner_Actions
         For Each o In Engine.Menus
             If o Is oMenu Then
                 Engine.Menus.Remove(oMenu.Key)
-                ' Engine.Menus uses 1-based positions and the fourth argument is After, so with
-                ' menus A,B,C, moving C (intIndex 2) removes it and adds it after position 1,
-                ' giving A,C,B. Exit For right after the Remove stops the For Each from stepping
-                ' through the changed collection.
-                Engine.Menus.Add(oMenu, oMenu.Key, Nothing, intIndex - 1)
+                ' Engine.Menus uses 1-based positions and the third argument is Before, so with
+                ' menus A,B,C, moving C (intIndex 2) removes it and adds it before position 2,
+                ' giving A,C,B, and moving B adds it before position 1. Exit For right after the
+                ' Remove stops the For Each from stepping through the changed collection.
+                Engine.Menus.Add(oMenu, oMenu.Key, intIndex)
                 Exit For
             End If
             intIndex += 1

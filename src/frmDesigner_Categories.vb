@@ -42,6 +42,7 @@ Public Class frmDesigner_Categories
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Dim sNewName As String = cboCategory.Text.Trim
+        If sNewName = "" Then Exit Sub
         ' FindStringExact ignores case, so "movies" counts as a duplicate of "Movies".
         If lstCategories.FindStringExact(sNewName) <> -1 Then
             MsgBox(sNewName & " is already in the list", MsgBoxStyle.Exclamation, "Category exists")

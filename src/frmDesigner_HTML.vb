@@ -75,8 +75,9 @@ Public Class frmDesigner_HTML
     End Sub
 
     Private Sub txtFindHTML_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFindHTML.TextChanged
-        ' A changed search term restarts from the top rather than from the last match.
-        txtHTML.SelectionStart = 0
+        ' A changed search term restarts from the top rather than from the last match: from the
+        ' end, a forward find wraps to the start and a backward find starts at the end.
+        txtHTML.SelectionStart = ParseHTML.HTMLCRLFConvertedLower.Length
     End Sub
 #End Region
 

@@ -341,6 +341,8 @@ Public Class frmDesigner_Main
         ' The list gets no duplicate entry. Fetching the same text again overwrites the cache file
         ' and reselects the existing entry.
         If lstSearchText.FindStringExact(strSearchText) = -1 Then lstSearchText.Items.Add(strSearchText)
+        ' Cleared first, so that reselecting the entry already selected still reloads its page.
+        lstSearchText.SelectedIndex = -1
         lstSearchText.SelectedIndex = lstSearchText.FindStringExact(strSearchText)
       Catch ex As Exception
         ' If the file could not be created tell the user!

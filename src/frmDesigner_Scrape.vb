@@ -75,6 +75,7 @@ Public Class frmDesigner_Scrape
 
         ' Clears the previous page's display before fetching, so an error or a page without forms
         ' shows nothing stale.
+        _oForms = Nothing
         lvwForm.Items.Clear()
         lblType.Text = ""
         lblPage.Text = ""

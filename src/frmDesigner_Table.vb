@@ -406,6 +406,7 @@ Public Class frmDesigner_Table
         oFrm.InputTable = Me.InputTable
 
         oFrm.ShowDialog()
+        oFrm.Dispose()
         oFrm = Nothing
 
         OutputTable = Nothing
@@ -487,10 +488,10 @@ Public Class frmDesigner_Table
 
         'Set context menu's
         Dim oCtrl As Control
-        ' The grid's child controls get the same menu and MouseDown handler. A handler is added
-        ' again on every call.
+        ' The grid's child controls get the same menu and MouseDown handler, once each.
         For Each oCtrl In Me.grdInputTable.Controls
             oCtrl.ContextMenu = mnuInputTable
+            RemoveHandler oCtrl.MouseDown, AddressOf grdInputTable_MouseDown
             AddHandler oCtrl.MouseDown, AddressOf grdInputTable_MouseDown
         Next
 
@@ -529,6 +530,7 @@ Public Class frmDesigner_Table
             oFrm = New frmDesigner_Zoom
             oFrm.Data = OutputTable.Rows(lRow).Item(lColumn).ToString()
             oFrm.ShowDialog()
+            oFrm.Dispose()
             oFrm = Nothing
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -558,6 +560,7 @@ Public Class frmDesigner_Table
             oFrm = New frmDesigner_Zoom
             oFrm.Data = sData
             oFrm.ShowDialog()
+            oFrm.Dispose()
             oFrm = Nothing
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -702,6 +705,7 @@ Public Class frmDesigner_Table
         oFrm.ParseHTML = ParseHTML
         oFrm.Page = Page
         oFrm.ShowDialog()
+        oFrm.Dispose()
 
         ' The rows dialog may have changed the engine's rows, so every cached table is dropped.
         ' The previous row is kept by name, or the default row is used instead.

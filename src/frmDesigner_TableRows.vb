@@ -412,6 +412,7 @@ Public Class frmDesigner_TableRows
         ' and hit-test handler.
         For Each ctrlChild In grdInputTable.Controls
             ctrlChild.ContextMenu = Me.mnuInputTable
+            RemoveHandler ctrlChild.MouseDown, AddressOf grdInputTable_MouseDown
             AddHandler ctrlChild.MouseDown, AddressOf grdInputTable_MouseDown
         Next
     End Sub
@@ -552,7 +553,7 @@ Public Class frmDesigner_TableRows
     Private tblStrippedInput As DataTable
     Private ReadOnly Property StrippedInputTable() As DataTable
         Get
-            If Me.tblStrippedInput Is Nothing Then
+            If Me.tblStrippedInput Is Nothing AndAlso Me.InputTable IsNot Nothing Then
                 ' Clone copies only the columns. Each cell has its HTML tags stripped and is
                 ' trimmed, and DBNull becomes an empty string.
                 Me.tblStrippedInput = Me.InputTable.Clone
@@ -768,7 +769,15 @@ Public Class frmDesigner_TableRows
     Private Sub txtRow_IDColumn_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRow_IDColumn.Validating
         If Me.lvwRows.SelectedItems.Count = 0 Then Exit Sub
         Dim oLVI As ListViewItem = Me.lvwRows.SelectedItems(0)
-        Me.Form_Row.Column = Me.Form_IDColumn
+        ' Text that is not a whole number is refused, as for a field's column, and the row keeps
+        ' its old column.
+        Try
+            Me.Form_Row.Column = Me.Form_IDColumn
+        Catch
+            e.Cancel = True
+            MsgBox("Invalid column value")
+            Exit Sub
+        End Try
         oLVI.SubItems(1).Text = Me.Form_Row.Column.ToString
         Call RefreshTable()
     End Sub

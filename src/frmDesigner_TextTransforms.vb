@@ -411,9 +411,10 @@ Partial Public Class frmDesigner_TextTransforms
 
         Try
 
-            ' Nothing test data is treated as empty text so the steps can run on it.
+            ' Nothing test data is treated as empty text so the steps, and Restore, can run on it.
             If strFile Is Nothing Then
                 strFile = ""
+                strOriginal = ""
             End If
 
             'process each transform in turn
@@ -570,6 +571,9 @@ Partial Public Class frmDesigner_TextTransforms
         End If
 
         PopulateInputOutput()
+
+        ' Selecting the row again reloads its test data and the preview.
+        If intIndex <> -1 Then lvwTestData.Items(intIndex).Selected = True
 
     End Sub
 

@@ -47,7 +47,7 @@ Partial Class frmDesigner_Zoom
         Me.ClientSize = New System.Drawing.Size(600, 422)
         Me.Controls.Add(Me.txtData)
         Me.HelpProvider1.SetHelpKeyword(Me, "Zoom.html")
-        Me.HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TableOfContents)
+        Me.HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.Topic)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmDesigner_Zoom"
         Me.HelpProvider1.SetShowHelp(Me, True)

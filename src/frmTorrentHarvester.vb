@@ -1049,7 +1049,7 @@ Public Class frmTorrentHarvester
                 LaunchBrowser(oEngine.FullURL(oEngine.HomePage))
             ElseIf TypeOf itm.Tag Is CPage Then
                 Dim oPage As CPage = CType(itm.Tag, CPage)
-                LaunchBrowser(oPage.Engine.FullURL(oPage.URL))
+                LaunchBrowser(oPage.Engine.FullURL(oPage.Engine.HomePage))
             End If
         End If
     End Sub

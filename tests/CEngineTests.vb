@@ -128,6 +128,10 @@ Public Class CEngineTests
         oEngine.IsCurrentNoSave = False
         g_oSettings.ReadCurrentEngines()
         Assert.True(oEngine.IsCurrent)
+        ' Settings that never stored the current engines leave each one unticked.
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\\GarneZa\\Torrent Harvester").DeleteValue("Current Engines")
+        g_oSettings.ReadCurrentEngines()
+        Assert.False(oEngine.IsCurrent)
 
         oEngine.Delete()
         Assert.False(File.Exists(EnginesFolder & "Engine - Fresh.xml"))

@@ -11,6 +11,14 @@ Public Class FormsTests
             strNames &= oElement.Name & ";"
         Next
         Assert.Equal(";q;cat;", strNames)
+
+        ' A select with no options, directly followed by another field
+        oParseHTML.HTML = "<form><select name=""a""><input name=""b""><select name=""c""></form>"
+        strNames = ""
+        For Each oElement As CFormElement In New CForms(oParseHTML).FormElementsCollection(1)
+            strNames &= oElement.Name & ";"
+        Next
+        Assert.Equal(";a;b;c;", strNames)
     End Sub
 
 End Class

@@ -64,6 +64,38 @@ Public Class ParseTests
         Assert.Equal("2", tbl.Rows(1)(2))
     End Sub
 
+    ' A page ending inside a table: after a comment with little or nothing behind it, or a comment
+    ' never closed, the rows read so far make the table; with no table left, it is empty.
+    <Fact>
+    Public Sub GetNextTableEndsAtThePageEndAndGivesNoTableWhenNoneFollows()
+        For Each strEnd As String In New String() {"<!-- x -->ab", "<!-- x -->", "<!-- never closed"}
+            Dim oParseHTML As New CParseHTML
+            oParseHTML.HTML = "<table><tr><td>1</td></tr>" & strEnd
+            Dim oRead As Tasks.Task(Of DataTable) = Tasks.Task.Run(Function() oParseHTML.GetNextTable("", False))
+            Assert.True(oRead.Wait(5000), strEnd)
+            Assert.Equal("1", oRead.Result.Rows(0)(0))
+            Assert.Equal(0, oParseHTML.GetNextTable("", False).Rows.Count)
+        Next
+    End Sub
+
+    ' A page fetched into the parser that read another page is searched in its own text, whatever the case.
+    <Fact>
+    Public Sub ASecondPageIsSearchedIgnoringCase()
+        InitProgram()
+        Dim intPort As Integer = FreePort()
+        Dim oSite As HttpListener = StandInSite.modSite.Start(intPort)
+        Dim oParseHTML As New CParseHTML
+        Try
+            oParseHTML.GetPageHTML("http://127.0.0.1:" & intPort & "/search?q=ubuntu", "")
+            Assert.True(oParseHTML.PositionAtNext("UBUNTU", False))
+            oParseHTML.GetPageHTML("http://127.0.0.1:" & intPort & "/search?q=debian", "")
+        Finally
+            oSite.Close()
+        End Try
+        Assert.True(oParseHTML.PositionAtNext("DEBIAN", False))
+        Assert.Equal(oParseHTML.HTML.ToLower.IndexOf("debian"), oParseHTML.Position)
+    End Sub
+
     <Fact>
     Public Sub ConvertCRLFConvertsALineFeedAfterTheFirstCharacter()
         Assert.Equal("a" & vbCrLf & "b", g_oStrings.ConvertCRLF("a" & vbLf & "b"))
