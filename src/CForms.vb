@@ -10,7 +10,7 @@ Public Class CForms
         Dim nTagID As CParseHTML.ETag = CParseHTML.ETag.tagUnknown
         Dim strTag As String
         Dim nSavePosition As Integer
-        Dim objFormElemenet As CFormElement
+        Dim oFormElement As CFormElement
 
         ' Any exception ends parsing silently; forms already added are kept, the one in progress
         ' is lost.
@@ -27,7 +27,7 @@ Public Class CForms
                         Case CParseHTML.ETag.tagForm, CParseHTML.ETag.tagInput
                             oElements.Add(New CFormElement(strTag, nTagID))
                         Case CParseHTML.ETag.tagSelect
-                            objFormElemenet = New CFormElement(strTag, nTagID)
+                            oFormElement = New CFormElement(strTag, nTagID)
                             ' This tag can have no close tag, eg <SELECT /> 
                             If Not strTag.EndsWith("/>") Then
                                 ' So far we've only got the opening select tag. Look for options or form end
@@ -37,7 +37,7 @@ Public Class CForms
                                 ' Options are gathered until the select closes, another field or
                                 ' form starts, the form ends, or the input runs out.
                                 Do Until (nTagID = CParseHTML.ETag.tagSelectEnd) Or (nTagID = CParseHTML.ETag.tagInput) Or (nTagID = CParseHTML.ETag.tagSelect) Or (nTagID = CParseHTML.ETag.tagForm) Or (nTagID = CParseHTML.ETag.tagFormEnd) Or (oParseHTML.EOF = True)
-                                    If nTagID = CParseHTML.ETag.tagOption Then objFormElemenet.AddOption(strTag)
+                                    If nTagID = CParseHTML.ETag.tagOption Then oFormElement.AddOption(strTag)
                                     nSavePosition = oParseHTML.Position
                                     strTag = oParseHTML.GetNextData
                                     nTagID = oParseHTML.TagID(strTag)
@@ -47,7 +47,7 @@ Public Class CForms
                                     oParseHTML.Position = nSavePosition
                                 End If
                             End If
-                            oElements.Add(objFormElemenet)
+                            oElements.Add(oFormElement)
                         Case CParseHTML.ETag.tagFormEnd
 
                         Case Else

@@ -95,7 +95,7 @@ Public Class FilterControl
         End Set
     End Property
 
-    Property DateVale() As Date
+    Property DateValue() As Date
         Get
             ' The time part is dropped, so filters compare whole days.
             Return Me.dtmValue.Value.Date

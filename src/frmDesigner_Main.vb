@@ -501,7 +501,7 @@ Finished:
 
   Public Event EngineChanged(ByVal oEngine As CEngine)
 
-  Private Sub SetLoginEabledState()
+  Private Sub SetLoginEnabledState()
     If Engine.IsAvailable Then
       pnlSearchPage.Enabled = False
       btnAdd.Enabled = False

@@ -638,7 +638,7 @@ Public Class frmDesigner_Table
         End If
     End Sub
 
-    Private Sub ResetInputTooltop(ByVal x As Integer, ByVal y As Integer)
+    Private Sub ResetInputTooltip(ByVal x As Integer, ByVal y As Integer)
         Try
             Dim HTI As System.Windows.Forms.DataGrid.HitTestInfo = grdInputTable.HitTest(x, y)
 
@@ -656,7 +656,7 @@ Public Class frmDesigner_Table
         End Try
     End Sub
 
-    Private Sub ResetOutputTooltop(ByVal x As Integer, ByVal y As Integer)
+    Private Sub ResetOutputTooltip(ByVal x As Integer, ByVal y As Integer)
         Try
             Dim HTI As System.Windows.Forms.DataGrid.HitTestInfo = grdOutputTable.HitTest(x, y)
 
@@ -673,11 +673,11 @@ Public Class frmDesigner_Table
     End Sub
 
     Private Sub grdInputTable_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdInputTable.MouseMove
-        ResetInputTooltop(e.X, e.Y)
+        ResetInputTooltip(e.X, e.Y)
     End Sub
 
     Private Sub grdOutputTable_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdOutputTable.MouseMove
-        ResetOutputTooltop(e.X, e.Y)
+        ResetOutputTooltip(e.X, e.Y)
     End Sub
 
     Private Sub frmDesigner_Table_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

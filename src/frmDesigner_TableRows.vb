@@ -425,17 +425,17 @@ Public Class frmDesigner_TableRows
     ''' and DEFAULT rows can't be deleted.
     ''' </summary>
     Private Sub grdInputTable_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdInputTable.MouseDown
-        Dim oHiTest As DataGrid.HitTestInfo
+        Dim oHitTest As DataGrid.HitTestInfo
         Dim strType As String
 
         Try
-            oHiTest = Me.grdInputTable.HitTest(e.X, e.Y)
-            If oHiTest.Type = DataGrid.HitTestType.Cell Then
-                Me.grdInputTable.CurrentCell = New DataGridCell(oHiTest.Row, oHiTest.Column)
-                strType = Me.InputTable.Rows(oHiTest.Row)(0).ToString
-                Me.mnuCreateRow.Visible = ((oHiTest.Column <> 0) And (strType <> "SKIPPED"))
+            oHitTest = Me.grdInputTable.HitTest(e.X, e.Y)
+            If oHitTest.Type = DataGrid.HitTestType.Cell Then
+                Me.grdInputTable.CurrentCell = New DataGridCell(oHitTest.Row, oHitTest.Column)
+                strType = Me.InputTable.Rows(oHitTest.Row)(0).ToString
+                Me.mnuCreateRow.Visible = ((oHitTest.Column <> 0) And (strType <> "SKIPPED"))
                 Me.mnuDeleteRow.Visible = ((strType <> "DEFAULT") And (strType <> "SKIPPED"))
-                Me.mnuZoomText.Visible = (oHiTest.Column <> 0)
+                Me.mnuZoomText.Visible = (oHitTest.Column <> 0)
                 Me.grdInputTable.ContextMenu = Me.mnuInputTable
             Else
                 Me.grdInputTable.ContextMenu = Nothing

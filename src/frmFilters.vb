@@ -107,7 +107,7 @@ Public Class frmFilters
                             [oF].NumberValue = oTempFC.NumberValue
                             [oF].Operator = oTempFC.Operator
                         Case CField.EFieldType.ftDate
-                            [oF].DateValue = oTempFC.DateVale
+                            [oF].DateValue = oTempFC.DateValue
                             [oF].Operator = oTempFC.Operator
                         Case CField.EFieldType.ftFilesize
                             [oF].FilesizeValue = oTempFC.FilesizeValue
@@ -165,7 +165,7 @@ Public Class frmFilters
                         oTempFC.FilesizeValue = [oF].FilesizeValue
                         oTempFC.Operator = [oF].Operator
                     Case CField.EFieldType.ftDate
-                        oTempFC.DateVale = [oF].DateValue
+                        oTempFC.DateValue = [oF].DateValue
                         oTempFC.Operator = [oF].Operator
                 End Select
 

@@ -362,7 +362,7 @@ Public Class frmTorrentHarvester
     ''' <summary>
     ''' Shows the tooltip of the file under the pointer. Any failure clears the tooltip instead.
     ''' </summary>
-    Private Sub ResetTooltop(ByVal x As Integer, ByVal y As Integer)
+    Private Sub ResetTooltip(ByVal x As Integer, ByVal y As Integer)
         Try
             If g_oSettings.ShowTooltips Then
                 Dim itm As ListViewItem = Me.lvwSearch.GetItemAt(x, y)
@@ -380,13 +380,13 @@ Public Class frmTorrentHarvester
     End Sub
     Private Sub lvwSearch_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwSearch.MouseMove
         Try
-            ResetTooltop(e.X, e.Y)
+            ResetTooltip(e.X, e.Y)
         Catch
         End Try
     End Sub
     Private Sub lvwSearch_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwSearch.MouseWheel
         Try
-            ResetTooltop(e.X, e.Y)
+            ResetTooltip(e.X, e.Y)
         Catch
         End Try
     End Sub
