@@ -120,58 +120,58 @@ Public Class CFilter
 	End Function
 
 	Private Function CompareDates(ByVal strText As String) As Boolean
-		Dim date1 As Date = ConvDate(strText, #1/1/1980#)
+		Dim dteValue As Date = ConvDate(strText, #1/1/1980#)
 		Select Case [Operator]
 			Case EOperator.opEqualTo
-				Return date1 = DateValue
+				Return dteValue = DateValue
 			Case EOperator.opGreaterThan
-				Return date1 > DateValue
+				Return dteValue > DateValue
 			Case EOperator.opGreaterThanOrEqualTo
-				Return date1 >= DateValue
+				Return dteValue >= DateValue
 			Case EOperator.opLessThan
-				Return date1 < DateValue
+				Return dteValue < DateValue
 			Case EOperator.opLessThanOrEqualTo
-				Return date1 <= DateValue
+				Return dteValue <= DateValue
 			Case EOperator.opNotEqualTo
-				Return date1 <> DateValue
+				Return dteValue <> DateValue
 		End Select
 	End Function
 
 	Private Function CompareNumbers(ByVal strText As String) As Boolean
 		' Val reads only the leading number, so "12 seeds" gives 12 and text with no leading
 		' number gives 0.
-		Dim num1 As Double = Val(strText)
+		Dim dblValue As Double = Val(strText)
 		Select Case [Operator]
 			Case EOperator.opEqualTo
-				Return num1 = NumberValue
+				Return dblValue = NumberValue
 			Case EOperator.opGreaterThan
-				Return num1 > NumberValue
+				Return dblValue > NumberValue
 			Case EOperator.opGreaterThanOrEqualTo
-				Return num1 >= NumberValue
+				Return dblValue >= NumberValue
 			Case EOperator.opLessThan
-				Return num1 < NumberValue
+				Return dblValue < NumberValue
 			Case EOperator.opLessThanOrEqualTo
-				Return num1 <= NumberValue
+				Return dblValue <= NumberValue
 			Case EOperator.opNotEqualTo
-				Return num1 <> NumberValue
+				Return dblValue <> NumberValue
 		End Select
 	End Function
 
 	Private Function CompareSizes(ByVal strText As String) As Boolean
-		Dim dbl As Double = FilesizeInKB(strText)
+		Dim dblSizeInKB As Double = FilesizeInKB(strText)
 		Select Case [Operator]
 			Case EOperator.opEqualTo
-				Return dbl = dblFilesizeInKB
+				Return dblSizeInKB = dblFilesizeInKB
 			Case EOperator.opGreaterThan
-				Return dbl > dblFilesizeInKB
+				Return dblSizeInKB > dblFilesizeInKB
 			Case EOperator.opGreaterThanOrEqualTo
-				Return dbl >= dblFilesizeInKB
+				Return dblSizeInKB >= dblFilesizeInKB
 			Case EOperator.opLessThan
-				Return dbl < dblFilesizeInKB
+				Return dblSizeInKB < dblFilesizeInKB
 			Case EOperator.opLessThanOrEqualTo
-				Return dbl <= dblFilesizeInKB
+				Return dblSizeInKB <= dblFilesizeInKB
 			Case EOperator.opNotEqualTo
-				Return dbl <> dblFilesizeInKB
+				Return dblSizeInKB <> dblFilesizeInKB
 		End Select
 	End Function
 

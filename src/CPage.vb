@@ -79,20 +79,20 @@ Public Class CPage
         Dim oFile As New CFile
         Dim oPreviousFile As CFile = Nothing
         Dim oRow As CRow
-        Dim s As DataRow
+        Dim row As DataRow
         Dim tb As DataTable
 
         ' Page keys restart here, but Engine.Files keeps growing across calls.
         Files = New Collection
         nIndex = Engine.SkipHeader
         Do While (nIndex < tbl.Rows.Count)
-            s = tbl.Rows(nIndex)
+            row = tbl.Rows(nIndex)
             ' A key missing from Engine.Rows throws out of this method; only the field transforms
             ' are guarded.
-            oRow = Engine.Rows(s.Item(0))
+            oRow = Engine.Rows(row.Item(0))
             For Each oField In oRow.Fields
                 Try
-                    oFile(oField.Name) = oField.Transform(s, 1)
+                    oFile(oField.Name) = oField.Transform(row, 1)
                 Catch
                     ' A failing transform blanks the field instead of stopping the page.
                     oFile(oField.Name) = ""
@@ -129,11 +129,11 @@ Public Class CPage
 
         ' Load rows from files
         For Each oFile In Files
-            s = tb.NewRow
+            row = tb.NewRow
             For Each oField In Engine.AllFields
-                s.Item(oField.Name) = oFile(oField.Name)
+                row.Item(oField.Name) = oFile(oField.Name)
             Next oField
-            tb.Rows.Add(s)
+            tb.Rows.Add(row)
         Next oFile
 
         ' Finished
@@ -148,7 +148,7 @@ Public Class CPage
         Dim oField As CField
         Dim oFile As New CFile
         Dim oPreviousFile As CFile = Nothing
-        Dim s As DataRow
+        Dim row As DataRow
         Dim tb As DataTable
 
         Files = New Collection
@@ -156,11 +156,11 @@ Public Class CPage
         ' Unlike TransformTable, every row from 0 becomes its own file, with no header skip and no
         ' IsFinal check; only oRow.Fields are filled, inherited and output.
         Do While (nIndex < tbl.Rows.Count)
-            s = tbl.Rows(nIndex)
+            row = tbl.Rows(nIndex)
             For Each oField In oRow.Fields
                 Try
                     ' Offset 0, where TransformTable passes 1 to step over its row-key column.
-                    oFile(oField.Name) = oField.Transform(s, 0)
+                    oFile(oField.Name) = oField.Transform(row, 0)
                 Catch
                     oFile(oField.Name) = ""
                 End Try
@@ -194,11 +194,11 @@ Public Class CPage
 
         ' Load rows from files
         For Each oFile In Files
-            s = tb.NewRow
+            row = tb.NewRow
             For Each oField In oRow.Fields
-                s.Item(oField.Name) = oFile(oField.Name)
+                row.Item(oField.Name) = oFile(oField.Name)
             Next oField
-            tb.Rows.Add(s)
+            tb.Rows.Add(row)
         Next oFile
 
         ' Finished

@@ -186,13 +186,13 @@ Public Class FilterControl
             Select Case Me.DataType
                 Case CField.EFieldType.ftNumber
                     Try
-                        Dim num As Double = CDbl(Me.txtNumberValue.Text)
+                        Dim dblValue As Double = CDbl(Me.txtNumberValue.Text)
                     Catch
                         Return "Invalid number for " & Me.ColumnName
                     End Try
                 Case CField.EFieldType.ftFilesize
                     Try
-                        Dim num As Double = CDbl(Me.txtFilesizeValue.Text)
+                        Dim dblValue As Double = CDbl(Me.txtFilesizeValue.Text)
                     Catch
                         Return "Invalid filesize for " & Me.ColumnName
                     End Try

@@ -71,11 +71,10 @@ Public Class frmFilters
     ''' </summary>
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         ' User chose OK, accept the changes
-        Dim [oF] As CFilter
+        Dim oFilter As CFilter
         Dim strError As String = ""
         Dim strLoopError As String
         Dim oFC As FilterControl
-        Dim oTempFC As FilterControl
 
         ' Validate
         For Each oFC In m_DynamicControls
@@ -93,30 +92,28 @@ Public Class frmFilters
             ' Add filters
             Filters = New Microsoft.VisualBasic.Collection
             For Each oFC In m_DynamicControls
-                oTempFC = oFC
                 If oFC.ControlsVisible Then
-                    [oF] = New CFilter
-                    [oF].FieldName = oTempFC.ColumnName
-                    [oF].FieldType = oTempFC.DataType
-                    [oF].bAllowBlank = oFC.AllowBlank
-                    Select Case [oF].FieldType
+                    oFilter = New CFilter
+                    oFilter.FieldName = oFC.ColumnName
+                    oFilter.FieldType = oFC.DataType
+                    oFilter.bAllowBlank = oFC.AllowBlank
+                    Select Case oFilter.FieldType
                         Case CField.EFieldType.ftText
-                            [oF].TextValue = oTempFC.TextValue
-                            [oF].Operator = oTempFC.Operator
+                            oFilter.TextValue = oFC.TextValue
+                            oFilter.Operator = oFC.Operator
                         Case CField.EFieldType.ftNumber
-                            [oF].NumberValue = oTempFC.NumberValue
-                            [oF].Operator = oTempFC.Operator
+                            oFilter.NumberValue = oFC.NumberValue
+                            oFilter.Operator = oFC.Operator
                         Case CField.EFieldType.ftDate
-                            [oF].DateValue = oTempFC.DateValue
-                            [oF].Operator = oTempFC.Operator
+                            oFilter.DateValue = oFC.DateValue
+                            oFilter.Operator = oFC.Operator
                         Case CField.EFieldType.ftFilesize
-                            [oF].FilesizeValue = oTempFC.FilesizeValue
-                            [oF].Operator = oTempFC.Operator
+                            oFilter.FilesizeValue = oFC.FilesizeValue
+                            oFilter.Operator = oFC.Operator
                     End Select
 
-                    Filters.Add([oF])
+                    Filters.Add(oFilter)
                 End If
-                oTempFC = Nothing
             Next
 
             g_oSettings.MatchAllTitleWords = chkPostParseResults.Checked
@@ -132,9 +129,8 @@ Public Class frmFilters
 
     Private Sub frmAdvancedSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim oCol As CColumn
-        Dim [oF] As CFilter
+        Dim oFilter As CFilter
         Dim oFC As FilterControl
-        Dim oTempFC As FilterControl
 
         chkPostParseResults.Checked = g_oSettings.MatchAllTitleWords
 
@@ -149,30 +145,28 @@ Public Class frmFilters
         Next
 
         ' Open existing filters
-        For Each [oF] In Filters
+        For Each oFilter In Filters
             ' A filter whose key has no control throws on lookup and is skipped.
             Try
-                oFC = m_DynamicControls("_" & [oF].ColumnKey)
-                oTempFC = oFC
-                oTempFC.AllowBlank = [oF].bAllowBlank
-                Select Case [oF].FieldType
+                oFC = m_DynamicControls("_" & oFilter.ColumnKey)
+                oFC.AllowBlank = oFilter.bAllowBlank
+                Select Case oFilter.FieldType
                     Case CField.EFieldType.ftText
-                        oTempFC.TextValue = [oF].TextValue
+                        oFC.TextValue = oFilter.TextValue
                     Case CField.EFieldType.ftNumber
-                        oTempFC.NumberValue = [oF].NumberValue
-                        oTempFC.Operator = [oF].Operator
+                        oFC.NumberValue = oFilter.NumberValue
+                        oFC.Operator = oFilter.Operator
                     Case CField.EFieldType.ftFilesize
-                        oTempFC.FilesizeValue = [oF].FilesizeValue
-                        oTempFC.Operator = [oF].Operator
+                        oFC.FilesizeValue = oFilter.FilesizeValue
+                        oFC.Operator = oFilter.Operator
                     Case CField.EFieldType.ftDate
-                        oTempFC.DateValue = [oF].DateValue
-                        oTempFC.Operator = [oF].Operator
+                        oFC.DateValue = oFilter.DateValue
+                        oFC.Operator = oFilter.Operator
                 End Select
 
                 ' Showing the inputs is what makes OK include this column in Filters.
-                oTempFC.ControlsVisible = True
+                oFC.ControlsVisible = True
 
-                oTempFC = Nothing
             Catch
                 ' Can't find control, skip to next column
             End Try
