@@ -39,14 +39,14 @@ Public Class CParseHTML
         oSR.Close()
     End Sub
 
-    Public Sub SaveToFile(ByVal strFilename As String, Optional ByVal bDecrypt As Boolean = False)
-        Dim oSR As New StreamWriter(strFilename)
-        If bDecrypt = True Then
-            oSR.Write(SimpleEncryptDecrypt(HTML, 255))
+    Public Sub SaveToFile(ByVal strFilename As String, Optional ByVal bEncrypt As Boolean = False)
+        Dim oSW As New StreamWriter(strFilename)
+        If bEncrypt = True Then
+            oSW.Write(SimpleEncryptDecrypt(HTML, 255))
         Else
-            oSR.Write(HTML)
+            oSW.Write(HTML)
         End If
-        oSR.Close()
+        oSW.Close()
     End Sub
 #End Region
 
@@ -692,15 +692,15 @@ Public Class CParseHTML
     ''' </summary>
     Public Function GetStrippedTable(ByVal tblSource As DataTable) As DataTable
         Dim intCol As Integer
-        Dim rowNew As DataRow
+        Dim rowSource As DataRow
         Dim tblNew As DataTable = tblSource.Clone
-        For Each rowNew In tblSource.Rows
+        For Each rowSource In tblSource.Rows
             Dim rowInsert As DataRow = tblNew.NewRow
             For intCol = 0 To tblNew.Columns.Count - 1
-                If IsDBNull(rowNew(intCol)) = True Then
+                If IsDBNull(rowSource(intCol)) = True Then
                     rowInsert(intCol) = ""
                 Else
-                    rowInsert(intCol) = g_oStrings.StripHTMLTags(rowNew(intCol).ToString).Trim
+                    rowInsert(intCol) = g_oStrings.StripHTMLTags(rowSource(intCol).ToString).Trim
                 End If
             Next
             tblNew.Rows.Add(rowInsert)

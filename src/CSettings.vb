@@ -696,10 +696,10 @@ Public Class CSettings
     Public Property RegistryDouble(ByVal strKey As String) As Double
         Get
             Dim oRegistryKey As RegistryKey = RegistryBase()
-            Dim nValue As Double = CDbl(oRegistryKey.GetValue(strKey))
+            Dim dblValue As Double = CDbl(oRegistryKey.GetValue(strKey))
             oRegistryKey.Close()
             oRegistryKey = Nothing
-            RegistryDouble = nValue
+            RegistryDouble = dblValue
         End Get
         Set(ByVal Value As Double)
             Dim oRegistryKey As RegistryKey = RegistryBase()

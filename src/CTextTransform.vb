@@ -272,15 +272,15 @@ Public Class CTextTransform
     End Sub
 
     Private Function Perform_Replace(ByRef strSource As String, ByRef intPos As Integer, ByRef strClipboard As String) As Boolean
-        Dim strText As String
+        Dim strFrom As String
         Dim strTo As String
 
-        strText = Me("from")
+        strFrom = Me("from")
         strTo = Me("to")
         ' String.Replace throws on an empty search string. An empty "from" therefore skips the
         ' step and leaves the text and cursor as they were.
-        If strText <> "" Then
-            strSource = strSource.Replace(strText, strTo)
+        If strFrom <> "" Then
+            strSource = strSource.Replace(strFrom, strTo)
             intPos = 0
         End If
 
@@ -1003,19 +1003,19 @@ Public Class CTextTransform
     End Sub
 
     Private Function Perform_RemoveControlCharacters(ByRef strSource As String, ByRef intPos As Integer, ByRef strClipboard As String) As Boolean
-        Dim strDummy As String
+        Dim strResult As String
         Dim ch As Char
         Dim chEnum As CharEnumerator
 
-        strDummy = ""
+        strResult = ""
         chEnum = strSource.GetEnumerator
         While chEnum.MoveNext
             ch = chEnum.Current
             ' Only characters coded below 32 are dropped, such as tab, CR and LF. DEL and
             ' everything above it are kept.
-            If Asc(ch) >= 32 Then strDummy += ch
+            If Asc(ch) >= 32 Then strResult += ch
         End While
-        strSource = strDummy
+        strSource = strResult
 
         intPos = 0
         Perform_RemoveControlCharacters = True
@@ -1417,14 +1417,14 @@ Public Class CTextTransform
         End Set
     End Property
 
-    Default Public Property Variable(ByVal strValue As String) As String
+    Default Public Property Variable(ByVal strName As String) As String
         Get
             ' A missing key returns Nothing. VB treats Nothing as equal to "", so a missing "text"
             ' or "count" acts as empty in the comparisons above.
-            Variable = _Variables.Item(strValue)
+            Variable = _Variables.Item(strName)
         End Get
         Set(ByVal Value As String)
-            _Variables.Item(strValue) = value
+            _Variables.Item(strName) = value
         End Set
     End Property
 

@@ -9,13 +9,13 @@ Public TransformsCollection As Collection
 Public Function Transform(ByVal strData As String) As String
 Dim intPtr As Integer = 0
 Dim oTransform As CTextTransform
-Dim strLastAction As String = ""
+Dim strClipboard As String = ""
 
 Dim bError As Boolean
-Dim bOriginal As String
+Dim strOriginal As String
 
 bError = False
-bOriginal = strData
+strOriginal = strData
 
 For Each oTransform In TransformsCollection
 If bError Then
@@ -29,10 +29,10 @@ Else
 			Exit For
 		Case CTextTransform.ETransformType.ttRestore
 			' restore to original
-			strData = bOriginal
+			strData = strOriginal
 			intPtr = 0
 		Case Else
-			bError = Not oTransform.Perform(strData, intPtr, strLastAction)
+			bError = Not oTransform.Perform(strData, intPtr, strClipboard)
 	End Select
 
 End If

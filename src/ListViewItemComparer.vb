@@ -21,8 +21,8 @@ Class ListViewItemComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         ' Evaluate the two lisview items, trying to sort correctly.
         Dim nResult As Integer
-        Dim sngX As Double
-        Dim sngY As Double
+        Dim dblX As Double
+        Dim dblY As Double
         Dim oColumn As CColumn
         Dim dtmX As Date
         Dim dtmY As Date
@@ -46,15 +46,15 @@ Class ListViewItemComparer
 
                 Case CField.EFieldType.ftFilesize
                     ' Special value for filesize
-                    sngX = ConvertFilesize(strX)
-                    sngY = ConvertFilesize(strY)
-                    nResult = IIf(sngX > sngY, 1, IIf(sngX < sngY, -1, 0))
+                    dblX = ConvertFilesize(strX)
+                    dblY = ConvertFilesize(strY)
+                    nResult = IIf(dblX > dblY, 1, IIf(dblX < dblY, -1, 0))
 
                 Case CField.EFieldType.ftNumber
                     ' Val reads the leading number: "12 peers" gives 12, text with none gives 0.
-                    sngX = Val(strX)
-                    sngY = Val(strY)
-                    nResult = IIf(sngX > sngY, 1, IIf(sngX < sngY, -1, 0))
+                    dblX = Val(strX)
+                    dblY = Val(strY)
+                    nResult = IIf(dblX > dblY, 1, IIf(dblX < dblY, -1, 0))
 
                 Case CField.EFieldType.ftDate
                     ' Sort date
@@ -78,20 +78,20 @@ Class ListViewItemComparer
     ''' case-sensitive; other text goes to Val as is. A Nothing value gives 0.
     ''' </summary>
     Private Function ConvertFilesize(ByVal strFilesize As String) As Double
-        Dim sngValue As Double
+        Dim dblValue As Double
         Try
             If strFilesize.EndsWith("GB") Then
-                sngValue = Val(strFilesize.Substring(0, strFilesize.Length - 2).Trim) * 1000
+                dblValue = Val(strFilesize.Substring(0, strFilesize.Length - 2).Trim) * 1000
             ElseIf strFilesize.EndsWith("MB") Then
-                sngValue = Val(strFilesize.Substring(0, strFilesize.Length - 2).Trim)
+                dblValue = Val(strFilesize.Substring(0, strFilesize.Length - 2).Trim)
             ElseIf strFilesize.EndsWith("KB") Then
-                sngValue = Val(strFilesize.Substring(0, strFilesize.Length - 2).Trim) / 1000
+                dblValue = Val(strFilesize.Substring(0, strFilesize.Length - 2).Trim) / 1000
             Else
-                sngValue = Val(strFilesize)
+                dblValue = Val(strFilesize)
             End If
         Catch
-            sngValue = 0
+            dblValue = 0
         End Try
-        Return sngValue
+        Return dblValue
     End Function
 End Class

@@ -1,6 +1,6 @@
 Public Class frmCookies
 
-    Public g_oCookies As CCookies
+    Public oCookies As CCookies
     Public ShowAll As Boolean
 
     Public bFireEvents As Boolean
@@ -23,7 +23,7 @@ Public Class frmCookies
 
         lvwCookies.Items.Clear()
 
-        For Each oCookie In g_oCookies.Cookies
+        For Each oCookie In oCookies.Cookies
             If Me.chkShowAllCookies.Checked = True Then
                 bUse = True
             Else
@@ -88,7 +88,7 @@ Public Class frmCookies
         Dim i As Integer
         Dim sRoot As String
 
-        ' Suppresses CheckedChanged while ShowAll is restored, because g_oCookies is still Nothing
+        ' Suppresses CheckedChanged while ShowAll is restored, because oCookies is still Nothing
         ' here and PopulateCookies would fail on it.
         bFireEvents = False
         If ShowAll Then
@@ -96,15 +96,15 @@ Public Class frmCookies
         End If
         bFireEvents = True
 
-        g_oCookies = New CCookies
-        g_oCookies.GetFolders()
+        oCookies = New CCookies
+        oCookies.GetFolders()
 
         cboCookieFolder.Items.Clear()
 
         ' Item 0 is always the user folder; the Browse button and its handler rely on that
         ' position.
         cboCookieFolder.Items.Add(g_oSettings.UserCookieFolder)
-        For Each sRoot In g_oCookies.Folders
+        For Each sRoot In oCookies.Folders
             cboCookieFolder.Items.Add(sRoot)
         Next
 
@@ -128,7 +128,7 @@ Public Class frmCookies
         End If
         ' Browsing is offered only for the user folder entry at index 0.
         Me.btnBrowseFolder.Enabled = (cboCookieFolder.SelectedIndex = 0)
-        g_oCookies.Rescan()
+        oCookies.Rescan()
         PopulateCookies()
 
     End Sub

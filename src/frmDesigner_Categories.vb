@@ -29,10 +29,9 @@ Public Class frmDesigner_Categories
         
         cboCategory.Items.Clear()
         Dim sCat As String
-        ' Inside this loop Engine is the loop variable, not the form's field; each category any
-        ' engine uses is offered once unless already listed.
-        For Each Engine As CEngine In Engines
-            For Each sCat In Engine.Categories
+        ' Each category any engine uses is offered once unless already listed.
+        For Each oEngine As CEngine In Engines
+            For Each sCat In oEngine.Categories
                 If cboCategory.FindStringExact(sCat) = -1 And lstCategories.FindStringExact(sCat) = -1 Then
                     cboCategory.Items.Add(sCat)
                 End If
@@ -62,8 +61,8 @@ Public Class frmDesigner_Categories
         lstCategories.Items.RemoveAt(lstCategories.SelectedIndex)
 
         ' Check it is not shared by another engine
-        For Each Engine As CEngine In Engines
-            For Each sCategory As String In Engine.Categories
+        For Each oEngine As CEngine In Engines
+            For Each sCategory As String In oEngine.Categories
                 If sCategory = sCategoryToRemove Then
                     ' Still listed by some engine, so offer it in the drop-down again.
                     cboCategory.Items.Add(sCategoryToRemove)

@@ -386,11 +386,11 @@ Partial Public Class frmDesigner_TextTransforms
 
         Dim intTransform As Integer
         Dim oTransform As CTextTransform
-        Dim strDescription As String
+        Dim strClipboard As String
         Dim strOriginal As String
-        Dim strFile As String
+        Dim strData As String
         Dim intPos As Integer
-        Dim bErrorSelected As Boolean
+        Dim bError As Boolean
         Dim intSelectedTransform As Integer
 
         ' With nothing selected this is 0. No collection item has that index, so the selected-step
@@ -398,12 +398,12 @@ Partial Public Class frmDesigner_TextTransforms
         intSelectedTransform = lstTransforms.SelectedIndex + 1 'Collection indexes start at 1
         intPos = 0
 
-        strFile = TestData
-        bErrorSelected = False
-        strDescription = ""
+        strData = TestData
+        bError = False
+        strClipboard = ""
 
         'To handle restoring a string to the original "Test Data"
-        strOriginal = strFile
+        strOriginal = strData
 
         txtInputSelected.Text = ""
         txtOutputSelected.Text = ""
@@ -412,8 +412,8 @@ Partial Public Class frmDesigner_TextTransforms
         Try
 
             ' Nothing test data is treated as empty text so the steps, and Restore, can run on it.
-            If strFile Is Nothing Then
-                strFile = ""
+            If strData Is Nothing Then
+                strData = ""
                 strOriginal = ""
             End If
 
@@ -423,16 +423,16 @@ Partial Public Class frmDesigner_TextTransforms
                 oTransform = CType(Transforms.TransformsCollection.Item(intTransform), CTextTransform)
 
                 If intTransform = intSelectedTransform Then
-                    SetTransformData(txtInputSelected, strFile, intPos, bErrorSelected)
+                    SetTransformData(txtInputSelected, strData, intPos, bError)
                 End If
 
                 ' After a failed step, each following step is skipped until an error handler is
                 ' reached. The handler itself does not run, but it clears the flag so later steps
                 ' run again.
-                If bErrorSelected Then
+                If bError Then
 
                     ' Once an error is specified, all consequtive transforms do not run
-                    bErrorSelected = oTransform.ActionType <> CTextTransform.ETransformType.ttErrorHandler
+                    bError = oTransform.ActionType <> CTextTransform.ETransformType.ttErrorHandler
 
                 Else
 
@@ -447,7 +447,7 @@ Partial Public Class frmDesigner_TextTransforms
                     ElseIf oTransform.ActionType = CTextTransform.ETransformType.ttRestore Then
 
                         ' If restore, reset variables, don't perform transform
-                        strFile = strOriginal
+                        strData = strOriginal
                         ' Restore goes back to the test data as it was before any step, with the
                         ' position at the start, and performs nothing.
                         intPos = 0
@@ -455,24 +455,24 @@ Partial Public Class frmDesigner_TextTransforms
                     Else
 
                         ' Perform the transform
-                        bErrorSelected = Not oTransform.Perform(strFile, intPos, strDescription)
+                        bError = Not oTransform.Perform(strData, intPos, strClipboard)
 
                     End If
 
                 End If
 
                 If intTransform = intSelectedTransform Then
-                    SetTransformData(txtOutputSelected, strFile, intPos, bErrorSelected)
+                    SetTransformData(txtOutputSelected, strData, intPos, bError)
                 End If
 
             Next
 
             ' output results
-            If bErrorSelected Then
+            If bError Then
                 ' The chain ended in an unhandled error, so no result is shown.
                 txtOutput.Text = ""
             Else
-                txtOutput.Text = strFile.Trim
+                txtOutput.Text = strData.Trim
             End If
 
         Catch oException As Exception

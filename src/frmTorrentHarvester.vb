@@ -63,8 +63,8 @@ Public Class frmTorrentHarvester
             Me.AddFile(oFile)
             Me.Status("Searching...  " & Me.SearchResultsString)
 
-            Dim iItem As ListViewItem = EngineItem(oFile.Page.Engine)
-            If Not iItem Is Nothing Then
+            Dim itmEngine As ListViewItem = EngineItem(oFile.Page.Engine)
+            If Not itmEngine Is Nothing Then
                 ' A page row exists only while its engine is expanded. Subitems 3 and 4 are the
                 ' Results and Filtered columns.
                 If oFile.Page.Engine.Expanded Then
@@ -73,7 +73,7 @@ Public Class frmTorrentHarvester
                         .SubItems(4).Text = oFile.Page.DiscardedCount.ToString
                     End With
                 End If
-                With iItem
+                With itmEngine
                     .SubItems(3).Text = oFile.Page.Engine.Files.Count.ToString
                     .SubItems(4).Text = oFile.Page.Engine.DiscardedCount.ToString
                 End With
@@ -94,8 +94,8 @@ Public Class frmTorrentHarvester
                 Dim itmEngine As ListViewItem = Me.EngineItem(oPage.Engine)
                 If Not itmEngine Is Nothing Then
                     If oPage.Engine.Expanded Then
-                        Dim iPage As New ListViewItem
-                        With iPage
+                        Dim itmPage As New ListViewItem
+                        With itmPage
                             .Text = oPage.URL
                             .SubItems.Add(oPage.StatusString)
                             .SubItems.Add("")
@@ -107,7 +107,7 @@ Public Class frmTorrentHarvester
                         ' Page rows sit directly below their engine row in page order. This relies
                         ' on oPage.Index counting from 1, so the first page lands at the engine's
                         ' index plus one.
-                        Me.lvwEngines.Items.Insert(itmEngine.Index + oPage.Index, iPage)
+                        Me.lvwEngines.Items.Insert(itmEngine.Index + oPage.Index, itmPage)
                     End If
                     itmEngine.SubItems(2).Text = oPage.Engine.Pages.Count.ToString
                 End If
@@ -165,8 +165,8 @@ Public Class frmTorrentHarvester
     ''' </summary>
     Private Sub CreateMenu(ByVal oEngine As CEngine)
         Dim i As Integer = 0
-        For Each mnuItem As CMenu In oEngine.Menus
-            Dim newMenu As New MenuItem(mnuItem.Name)
+        For Each oMenu As CMenu In oEngine.Menus
+            Dim newMenu As New MenuItem(oMenu.Name)
             mnuSearch.MenuItems.Add(i, newMenu)
             AddHandler newMenu.Click, AddressOf MenuClicked
             i = i + 1

@@ -15,7 +15,7 @@ Public URL As String
 Public UpdateEngines As Collection
 Public WhatsNew As String
 
-Private _URL As String
+Private _strUpdatesURL As String
 Public Function FullURL(ByVal strRelativeURL As String) As String
 If strRelativeURL Is Nothing Then strRelativeURL = ""
 
@@ -24,7 +24,7 @@ If strRelativeURL.IndexOf("://") <> -1 Then
 FullURL = strRelativeURL
 Else
 Dim strURL As String
-strURL = _URL
+strURL = _strUpdatesURL
 If strURL.EndsWith("/") Then
 	strURL = strURL.Substring(0, strURL.Length - 1)
 End If
@@ -40,10 +40,10 @@ FullURL = strRelativeURL
 End If
 End Function
 Public Function Load(ByVal strURL As String) As Boolean
-_URL = strURL
+_strUpdatesURL = strURL
 Try
-If Download("Update Definitions", _URL & "/" & UpdatesFilename, UpdatesFilename, TempFolder, "") Then
-	Dim u As CUpdateEngine
+If Download("Update Definitions", _strUpdatesURL & "/" & UpdatesFilename, UpdatesFilename, TempFolder, "") Then
+	Dim oUpdateEngine As CUpdateEngine
 	UpdateEngines = New Collection
 
 	Dim oNodeRoot As CXMLNode = New CXMLNode(TempFolder & UpdatesFilename)
@@ -52,18 +52,18 @@ If Download("Update Definitions", _URL & "/" & UpdatesFilename, UpdatesFilename,
 	For Each oNode In oNode.ChildNodes
 		Select Case oNode.Name
 			Case "engine"
-				u = New CUpdateEngine
-				u.URL = FullURL(oNode("url", ""))
-				u.Name = oNode("name", "")
-				u.Filename = oNode("filename", "")
-				u.EngineDate = ConvDateWithMask(oNode("date", ""), "yyyyMMdd", #1/1/1980#)
-				u.Version = oNode("version", "")
-				If u.Version = "0.7b" Then
-					If u.Engine Is Nothing Then
-						UpdateEngines.Add(u)
+				oUpdateEngine = New CUpdateEngine
+				oUpdateEngine.URL = FullURL(oNode("url", ""))
+				oUpdateEngine.Name = oNode("name", "")
+				oUpdateEngine.Filename = oNode("filename", "")
+				oUpdateEngine.EngineDate = ConvDateWithMask(oNode("date", ""), "yyyyMMdd", #1/1/1980#)
+				oUpdateEngine.Version = oNode("version", "")
+				If oUpdateEngine.Version = "0.7b" Then
+					If oUpdateEngine.Engine Is Nothing Then
+						UpdateEngines.Add(oUpdateEngine)
 					Else
-						If u.Engine.EngineDate < u.EngineDate Then
-							UpdateEngines.Add(u)
+						If oUpdateEngine.Engine.EngineDate < oUpdateEngine.EngineDate Then
+							UpdateEngines.Add(oUpdateEngine)
 						End If
 					End If
 				End If

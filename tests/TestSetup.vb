@@ -19,10 +19,10 @@ Public Module TestSetup
 
     ' A loopback port that nothing listens on, for a test's own server or a site that is down.
     Public Function FreePort() As Integer
-        Dim oPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        oPort.Start()
-        FreePort = CType(oPort.LocalEndpoint, Net.IPEndPoint).Port
-        oPort.Stop()
+        Dim oListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        oListener.Start()
+        FreePort = CType(oListener.LocalEndpoint, Net.IPEndPoint).Port
+        oListener.Stop()
     End Function
 
 End Module
