@@ -674,7 +674,7 @@ Public Class frmDesigner_TableRows
             'Add the find
             oTableFind = New CEngine.StructTableFind
             oTableFind.Table = strTable
-            oTableFind.Skip = CInt(intSkip)
+            oTableFind.Skip = intSkip
             Me._TableFinds.Add(oTableFind)
         End While
 

@@ -302,7 +302,7 @@ Public Class frmTorrentHarvester
                         ' is the collection key, and Collection.Add throws on a repeated key.
                         If oEngine.IsCurrent Then oEngineList.Add(oEngine, oEngine.Name)
                     Next
-                    Me._oMultiSearch.Start(oEngineList, CStr(Me.txtSearch.Text.Trim.ToLower))
+                    Me._oMultiSearch.Start(oEngineList, Me.txtSearch.Text.Trim.ToLower)
                 End If
             End If
         Catch
@@ -333,7 +333,7 @@ Public Class frmTorrentHarvester
     ''' </summary>
     Private Property Searching() As Boolean
         Get
-            Return (CInt(Me.btnSearch.ImageIndex) = 1)
+            Return (Me.btnSearch.ImageIndex = 1)
         End Get
         Set(ByVal Value As Boolean)
             Me.cboCategory.Enabled = Not Value
