@@ -138,10 +138,9 @@ Public Class CFormElement
 	''' terminator is found, the result is "".
 	''' </summary>
 	Private Function GetText(ByVal strData As String, ByVal intPos As Integer) As String
-		Dim strQuoted, boolStop As Boolean
 		Dim strReturn As String
 		Dim intEnd As Integer
-		strReturn = "" : boolStop = False : strQuoted = False
+		strReturn = ""
 		Select Case strData.Chars(intPos)
 			Case """"c
 				intPos += 1

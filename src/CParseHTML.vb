@@ -162,7 +162,6 @@ Public Class CParseHTML
     ''' "a[x]b" with "[" and "]" gives "x".
     ''' </summary>
     Public Function GetTextBetween(ByVal strText1 As String, ByVal strText2 As String, Optional ByVal bFromEnd As Boolean = False) As String
-        Dim strText As String
         Dim intPos1 As Integer, intPos2 As Integer
 
         If bFromEnd = False Then
@@ -176,9 +175,7 @@ Public Class CParseHTML
         intPos2 = HTML.IndexOf(strText2, intPos1)
         If intPos2 = -1 Then Exit Function
 
-        strText = HTML.Substring(intPos1, intPos2 - intPos1)
-
-        Return strText
+        Return HTML.Substring(intPos1, intPos2 - intPos1)
     End Function
 
     ''' <summary>
@@ -272,7 +269,6 @@ Public Class CParseHTML
     Public Sub GetPageHTML(ByVal URL As String, ByVal strCookie As String)
         Dim oReq As HttpWebRequest, oResp As HttpWebResponse
         Dim oInStream As Stream, oOutStream As StreamWriter, oSR As StreamReader
-        Dim e As Encoding
         Dim intPos As Integer
         Dim strPostData As String = "", strMethod As String
 
@@ -316,8 +312,7 @@ Public Class CParseHTML
             oInStream = oResp.GetResponseStream
             ' Encoding.Default is the system ANSI code page. The charset the response declares is not
             ' used.
-            e = Encoding.Default
-            oSR = New StreamReader(oInStream, e)
+            oSR = New StreamReader(oInStream, Encoding.Default)
 
             'put response into my data (through HTML, which clears the cached copies of the last page)
             HTML = oSR.ReadToEnd

@@ -139,8 +139,7 @@ Public Class CStrings
 
         cryptStream.Write(bInput, 0, bInput.Length)
         cryptStream.FlushFinalBlock()
-        Dim enc As Encoding = Encoding.UTF8
-        Return enc.GetString(memStream.ToArray)
+        Return Encoding.UTF8.GetString(memStream.ToArray)
     End Function
 
     Public Function FindNext(ByVal strData As String, ByVal strFindChars As String, ByVal intStartAt As Integer) As Integer

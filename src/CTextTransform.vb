@@ -1161,10 +1161,8 @@ Public Class CTextTransform
                 ' A culture name of "" gives the invariant culture, whose ShortDatePattern is
                 ' overwritten with the mask. The "d" format in ParseExact then means exactly that
                 ' mask, so the mask uses .NET custom date syntax such as "dd/MM/yyyy".
-                Dim strCultureName As String
                 Dim oCultureInfo As Globalization.CultureInfo
-                strCultureName = ""
-                oCultureInfo = New Globalization.CultureInfo(strCultureName, True)
+                oCultureInfo = New Globalization.CultureInfo("", True)
                 oCultureInfo.DateTimeFormat.ShortDatePattern = strMask
                 ' NoCurrentDateDefault makes text holding only a time get the date 1/1/0001 rather
                 ' than today.

@@ -112,10 +112,8 @@ Public Class frmColumns
 
     Private Sub btnColumnMoveUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColumnMoveUp.Click
         Dim nIndex As Integer = lvwCategoryColumns.SelectedIndices(0)
-        Dim oItemUP As ListViewItem = lvwCategoryColumns.Items.Item(nIndex)
         Dim oItemDOWN As ListViewItem = lvwCategoryColumns.Items.Item(nIndex - 1)
         Dim oColDown As CColumn = CType(oItemDOWN.Tag, CColumn)
-        Dim oColUp As CColumn = CType(oItemUP.Tag, CColumn)
         lvwCategoryColumns.Items.Remove(oItemDOWN)
         lvwCategoryColumns.Items.Insert(nIndex, oItemDOWN)
         ' Returns focus to the list so the moved row stays highlighted.
@@ -133,10 +131,8 @@ Public Class frmColumns
 
     Private Sub btnColumnMoveDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColumnMoveDown.Click
         Dim nIndex As Integer = lvwCategoryColumns.SelectedIndices(0)
-        Dim oItemUP As ListViewItem = lvwCategoryColumns.Items.Item(nIndex)
         Dim oItemDOWN As ListViewItem = lvwCategoryColumns.Items.Item(nIndex + 1)
         Dim oColDown As CColumn = CType(oItemDOWN.Tag, CColumn)
-        Dim oColUp As CColumn = CType(oItemUP.Tag, CColumn)
         lvwCategoryColumns.Items.Remove(oItemDOWN)
         lvwCategoryColumns.Items.Insert(nIndex, oItemDOWN)
         lvwCategoryColumns.Select()

@@ -66,7 +66,6 @@ Public Class frmDesigner_Main
         RaiseEvent EngineChanged(Engine)
         Engine.Pages = Nothing
       Case MsgBoxResult.No
-        strCookie = ""
         ' The session cookie held when the form opened is put back after Load, so discarding edits
         ' does not also discard the login cookie already held for this engine.
         strCookie = _oPreviousLogin.Cookie

@@ -275,7 +275,6 @@ Public Class frmDesigner_Scrape
             Dim intCount As Integer
             Dim intItem As Integer
             Dim intCountChecked As Integer = 0
-            Dim lviForm As ListViewItem = Nothing
             intCount = 0
             For Each lviItem As ListViewItem In lvwForm.Items
                 ' Uses the same row-to-item offset as lvwForm_SelectedIndexChanged. intItem starts
@@ -290,7 +289,6 @@ Public Class frmDesigner_Scrape
                     intCount += 1
                     If lviItem.Checked Then
                         intCountChecked += 1
-                        lviForm = lviItem
                     End If
                 End If
                 intItem += 1

@@ -277,7 +277,6 @@ Public Class frmTorrentHarvester
         End Try
     End Sub
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
-        Dim strCategory As String = Me.cboCategory.Text
         Try
             If Me.Searching Then
                 Me._oMultiSearch.Halt()
@@ -422,7 +421,6 @@ Public Class frmTorrentHarvester
     ''' </summary>
     Private Sub ResizeStatusColumns()
         Try
-            Dim iCol As Integer = 1
             Dim iWidth As Integer = Me.lvwEngines.Width - (Me.lvwEngines.Columns(1).Width + _
                                                            Me.lvwEngines.Columns(2).Width + _
                                                            Me.lvwEngines.Columns(3).Width + _
