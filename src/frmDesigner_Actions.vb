@@ -202,7 +202,7 @@ Partial Public Class frmDesigner_Actions
         Try
             oCommand = New CCommand
             ' Every new command starts as this type, with no variables set.
-            oCommand.Name = "launchurl"
+            oCommand.Name = CommandName_LaunchURL
             oMenu.Commands.Add(oCommand)
 
             ' The list is flat: each menu row is followed directly by its commands. The new

@@ -122,7 +122,7 @@ Public Class frmSettings
 
             g_oSettings.MaxConcurrentSearches = iValue
         Catch ex As Exception
-            MsgBox("Invalid number of maximum concurrent searches", 0, "Data Entry Error")
+            MsgBox("Invalid number of maximum concurrent searches", MsgBoxStyle.OkOnly, "Data Entry Error")
             e.Cancel = True
         End Try
     End Sub
@@ -138,7 +138,7 @@ Public Class frmSettings
             g_oSettings.PageLoadTimeout = iValue
 
         Catch ex As Exception
-            MsgBox("Invalid timeout value", 0, "Data Entry Error")
+            MsgBox("Invalid timeout value", MsgBoxStyle.OkOnly, "Data Entry Error")
             e.Cancel = True
         End Try
     End Sub
@@ -155,7 +155,7 @@ Public Class frmSettings
             g_oSettings.MaxPagesPerEngine = iValue
 
         Catch ex As Exception
-            MsgBox("Invalid maximum pages per engine", 0, "Data Entry Error")
+            MsgBox("Invalid maximum pages per engine", MsgBoxStyle.OkOnly, "Data Entry Error")
             e.Cancel = True
         End Try
     End Sub
@@ -170,7 +170,7 @@ Public Class frmSettings
             g_oSettings.MaxResultsPerEngine = iValue
 
         Catch ex As Exception
-            MsgBox("Invalid maximum results per engine", 0, "Data Entry Error")
+            MsgBox("Invalid maximum results per engine", MsgBoxStyle.OkOnly, "Data Entry Error")
             e.Cancel = True
         End Try
     End Sub

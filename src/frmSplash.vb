@@ -43,7 +43,7 @@ Public Class frmSplash
                 thisEngine = New CEngine(EngineName)
                 thisEngine.Filename = EnginesFolder & strEngine
                 ' Only definitions whose version matches the one shown in lblVersion are loaded.
-                If thisEngine.Version = "0.7b" Then
+                If thisEngine.Version = ProgramVersion Then
                     Engines.Add(thisEngine, thisEngine.Name)
                     nEngineCount += 1
                     Status("Loaded Engine " & nEngineCount.ToString & " :  " & EngineName)

@@ -1122,15 +1122,15 @@ Public Class frmTorrentHarvester
     End Sub
 
     Private Sub mnuMain_Help_Contents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Contents.Click
-        System.Windows.Forms.Help.ShowHelp(Me, "Torrent Harvester.chm", HelpNavigator.TableOfContents)
+        System.Windows.Forms.Help.ShowHelp(Me, HelpFile, HelpNavigator.TableOfContents)
     End Sub
 
     Private Sub mnuMain_Help_Index_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Index.Click
-        System.Windows.Forms.Help.ShowHelp(Me, "Torrent Harvester.chm", HelpNavigator.Index)
+        System.Windows.Forms.Help.ShowHelp(Me, HelpFile, HelpNavigator.Index)
     End Sub
 
     Private Sub mnuMain_Help_Search_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Search.Click
-        System.Windows.Forms.Help.ShowHelp(Me, "Torrent Harvester.chm", HelpNavigator.Find)
+        System.Windows.Forms.Help.ShowHelp(Me, HelpFile, HelpNavigator.Find)
     End Sub
 
     Private Sub mnuMain_Help_Donate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Donate.Click

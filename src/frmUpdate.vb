@@ -17,9 +17,9 @@ Public Class frmUpdate
 
         If _oUpdate.Load(txtWebsite.Text) Then
 
-            ' Any version except empty or "0.7b" counts as a newer program release, so only its
+            ' Any version except empty or ProgramVersion counts as a newer program release, so only its
             ' release notes are shown and the engine list is skipped.
-            If _oUpdate.Version <> "" And _oUpdate.Version <> "0.7b" Then
+            If _oUpdate.Version <> "" And _oUpdate.Version <> ProgramVersion Then
                 btnUpdate.Enabled = True
                 txtVersionInfo.Visible = True
                 lvwUpdate.Visible = False
@@ -85,8 +85,8 @@ Public Class frmUpdate
         Dim oUEngine As CUpdateEngine
 
 
-        ' As in btnCheck_Click, an empty or "0.7b" program version installs the checked engine rows.
-        If _oUpdate.Version <> "" And _oUpdate.Version <> "0.7b" Then
+        ' As in btnCheck_Click, an empty program version or ProgramVersion installs the checked engine rows.
+        If _oUpdate.Version <> "" And _oUpdate.Version <> ProgramVersion Then
             _oUpdate.Update()
         Else
             If lvwUpdate.CheckedItems.Count = 0 Then
@@ -119,7 +119,7 @@ Public Class frmUpdate
 
         With oXMLUpdate.Create("program")
 
-            .AddAttribute("version", "0.7b", False)
+            .AddAttribute("version", ProgramVersion, False)
             .AddAttribute("filename", "Torrent Harvester 0.7b.exe", False)
             .AddAttribute("url", "update65/Torrent Harvester 0.7b.upd", False)
 
@@ -127,7 +127,7 @@ Public Class frmUpdate
 
         For Each oEngine In Engines
             With oXMLUpdate.Create("engine")
-                .AddAttribute("version", "0.7b", False)
+                .AddAttribute("version", ProgramVersion, False)
                 .AddAttribute("name", oEngine.Name, False)
                 ' Dates go out as yyyyMMdd, so they sort and compare as plain digit strings.
                 .AddAttribute("date", Format(oEngine.EngineDate, "yyyyMMdd"), False)

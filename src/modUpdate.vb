@@ -58,7 +58,7 @@ If Download("Update Definitions", _strUpdatesURL & "/" & UpdatesFilename, Update
 				oUpdateEngine.Filename = oNode("filename", "")
 				oUpdateEngine.EngineDate = ConvDateWithMask(oNode("date", ""), "yyyyMMdd", #1/1/1980#)
 				oUpdateEngine.Version = oNode("version", "")
-				If oUpdateEngine.Version = "0.7b" Then
+				If oUpdateEngine.Version = ProgramVersion Then
 					If oUpdateEngine.Engine Is Nothing Then
 						UpdateEngines.Add(oUpdateEngine)
 					Else
