@@ -235,7 +235,7 @@ Public Class frmDesigner_Main
 
   Private _oPreviousLogin As CLogin
 
-  Private Sub frmDesigner_Data_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+  Private Sub frmDesigner_Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
     ' This keeps the login object from when the form opened. Unchecking and then rechecking
     ' Require Login restores that same object with its fields, instead of leaving Login empty.
     _oPreviousLogin = Engine.Login

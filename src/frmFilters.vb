@@ -127,7 +127,7 @@ Public Class frmFilters
 
     End Sub
 
-    Private Sub frmAdvancedSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFilters_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim oCol As CColumn
         Dim oFilter As CFilter
         Dim oFC As FilterControl
@@ -178,7 +178,7 @@ Public Class frmFilters
     ''' <summary>
     ''' Runs on every close, detaching the Changed handlers before the controls are removed.
     ''' </summary>
-    Private Sub frmAdvancedSearch_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmFilters_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Remove all dynamic controls
         RemoveFilterControls()
     End Sub

@@ -266,7 +266,7 @@ Public Class frmTorrentHarvester
     ''' Activated fires every time the form regains focus. The static flag moves focus to the search
     ''' box only on the first activation.
     ''' </summary>
-    Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmTorrentHarvester_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
             Static s_bActivated As Boolean
             If Not s_bActivated Then
@@ -840,7 +840,7 @@ Public Class frmTorrentHarvester
         RepopulateFiles()
     End Sub
     Dim WithEvents _frmUpdate As frmUpdate
-    Private Sub mnuMain_Update_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Update.Click
+    Private Sub mnuMain_Help_Update_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMain_Help_Update.Click
         Me._frmUpdate = New frmUpdate()
         Me._frmUpdate.ShowDialog()
     End Sub
