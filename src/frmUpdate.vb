@@ -17,8 +17,8 @@ Public Class frmUpdate
 
         If _oUpdate.Load(txtWebsite.Text) Then
 
-            ' Any version except empty or ProgramVersion counts as a newer program release, so only its
-            ' release notes are shown and the engine list is skipped.
+            ' Any version except empty or ProgramVersion counts as a newer program release, so only
+            ' its release notes are shown and the engine list is skipped.
             If _oUpdate.Version <> "" And _oUpdate.Version <> ProgramVersion Then
                 btnUpdate.Enabled = True
                 txtVersionInfo.Visible = True
@@ -85,7 +85,8 @@ Public Class frmUpdate
         Dim oUEngine As CUpdateEngine
 
 
-        ' As in btnCheck_Click, an empty program version or ProgramVersion installs the checked engine rows.
+        ' As in btnCheck_Click, an empty program version or ProgramVersion installs the checked
+        ' engine rows.
         If _oUpdate.Version <> "" And _oUpdate.Version <> ProgramVersion Then
             _oUpdate.Update()
         Else
