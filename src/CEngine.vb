@@ -272,7 +272,7 @@ Public Class CEngine
                     ' The page transforms cut the next page's link out of the previous page
                     strURL = PagesTransforms.Transform(strPreviousHTML)
                     If strURL = "" Then Return ""
-                    Return FullURL(NextPage & HttpUtility.HtmlDecode(strURL))
+                    Return FullURL(NextPage & System.Net.WebUtility.HtmlDecode(strURL))
                 Case Else
                     ' For Page Number, page transforms that give nothing mean there is no next page
                     If PageType = EPageType.ptPageNumber AndAlso PagesTransforms.TransformsCollection.Count > 0 Then
