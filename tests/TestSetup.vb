@@ -6,6 +6,9 @@ Public Module TestSetup
     Public ReadOnly TestFolder As String = Path.Combine(Path.GetTempPath(), "th-tests-" & Process.GetCurrentProcess().Id) & "\"
 
     Public Sub InitProgram()
+        ' xunit runs the tests on changing pool threads, while Mono's WinForms context posts everything to one control
+        ' made on the first thread that made a control: a web request's continuation posted there would never run.
+        Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = False
         If g_oSettings Is Nothing Then g_oSettings = New CSettings
         EnginesFolder = TestFolder & "Engines\"
         DesignerCacheFolder = TestFolder & "Designer Cache\"
